@@ -52,16 +52,16 @@ Public Class Form1
             processes = Proc.ProcessName
             ' Length guards keep Substring from throwing on short process names. ProcessName has
             ' no ".exe", and any name starting with "LannoLia" counts as running.
-            If processes.Length >= 14 Then
+            If processes.Length >= 11 Then
                 ' Supervisor names also start with "LannoLia", so they must be skipped before
                 ' the general prefix test below. Otherwise this watchdog would count itself as the
                 ' running program.
-                If processes.Substring(0, 14) = "LannoLiaSpv" Then
+                If processes.Substring(0, 11) = "LannoLiaSpv" Then
                     Continue For
                 End If
             End If
-            If processes.Length >= 11 Then
-                If processes.Substring(0, 11) = "LannoLia" Then
+            If processes.Length >= 8 Then
+                If processes.Substring(0, 8) = "LannoLia" Then
                     processIsRunning = True
                     Exit For
                 End If
