@@ -36,26 +36,28 @@ Public Class LannoLiaSpvTests
 
     <Fact>
     Public Sub StartsLannoLiaOnceAndLogsAlreadyRunning()
-        ' LannoLia.exe in the working directory leaves a mark when the watchdog starts it.
+        ' LannoLia.exe in the working directory leaves its process id when the watchdog starts it.
         Dim fake = Path.Combine(work, "LannoLia.exe")
-        File.WriteAllText(fake, "#!/bin/sh" & vbLf & "touch """ & work & "/ran""" & vbLf)
+        Dim ran = Path.Combine(work, "ran")
+        File.WriteAllText(fake, "#!/bin/sh" & vbLf & "echo $$ > """ & ran & """" & vbLf & "exec sleep 60" & vbLf)
         Process.Start("chmod", "+x " & fake).WaitForExit()
         Dim cwd = Environment.CurrentDirectory
         Environment.CurrentDirectory = work
         Try
             Invoke("Form1_Load", spv, EventArgs.Empty)
             Dim deadline = Date.Now.AddSeconds(10)
-            While Not File.Exists(Path.Combine(work, "ran")) AndAlso Date.Now < deadline
+            While Not File.Exists(ran) AndAlso Date.Now < deadline
                 Threading.Thread.Sleep(100)
             End While
-            Assert.True(File.Exists(Path.Combine(work, "ran")))
+            Threading.Thread.Sleep(200)
+            started.Add(Process.GetProcessById(CInt(File.ReadAllText(ran))))
             Assert.Contains("* LannoLia Started: ", File.ReadAllText(LogFile))
 
-            File.Delete(Path.Combine(work, "ran"))
+            File.Delete(ran)
             RunProcessNamed("LannoLia")
             Invoke("Form1_Load", spv, EventArgs.Empty)
             Threading.Thread.Sleep(500)
-            Assert.False(File.Exists(Path.Combine(work, "ran")))
+            Assert.False(File.Exists(ran))
             Assert.Contains(" LannoLia already running: ", File.ReadAllText(LogFile))
         Finally
             Environment.CurrentDirectory = cwd
