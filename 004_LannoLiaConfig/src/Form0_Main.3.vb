@@ -42,7 +42,7 @@ Partial Public Class Form0_Main
         Me.dailyClosureCheckBox = New System.Windows.Forms.CheckBox
         Me.FolderBrowserDialog = New System.Windows.Forms.FolderBrowserDialog
         Me.saveTimeInterval = New System.Windows.Forms.Timer(Me.components)
-        Me.AxEpsonFPControl = New AxMelreRa.AxEpsonFPControl
+        Me.AxEpsonFPControl = New AxMelreRa.AxMivolixFPControl
         Me.PrintersTabPage = New System.Windows.Forms.TabPage
         Me.lblPrinterNum = New System.Windows.Forms.Label
         Me.NumericUpDownPrinterNum = New System.Windows.Forms.NumericUpDown

@@ -104,8 +104,8 @@ Partial Public Class Form0_Main
         readMelreRaXMLConfigFile()
 
         'default printer number
+        fillPrinterSettingsToForm(previousUpDownPrinterNumber)
         Me.NumericUpDownPrinterNum.Value = firstInstalledPrinterNumber
-        fillPrinterSettingsToForm(firstInstalledPrinterNumber)
 
         showHideCommunicationFormItems()
 
@@ -136,7 +136,7 @@ Partial Public Class Form0_Main
         'then its Installed and PrinterCommChannel attributes could have been changed by MelreRaConfig.exe
         If commSetUpByMelreRaConfig = False Then
             For i As Integer = 1 To MAX_PRINTERS_SUPPORTED
-                If printersSettingsArray(i).Installed = True And printersSettingsArray(i).commModality = enumEPS_COMM_MODALITY.COMM_IP Then
+                If printersSettingsArray(i).Installed = True And printersSettingsArray(i).commModality = enumEPS_COMM_MODALITY.COMM_SOCKET Then
                     If currentLanguage = languages.ITALIAN Then
                         ' The suffix names the file and printer in the message, for example "
                         ' Check Settings.xml file - Printer 2".

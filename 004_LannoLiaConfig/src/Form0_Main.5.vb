@@ -377,7 +377,7 @@ Partial Public Class Form0_Main
         ' check if a network printer is installed and the IP address is valid
         '
         For i As Integer = 1 To MAX_PRINTERS_SUPPORTED Step 1
-            If (printersSettingsArray(i).Installed = True) And (printersSettingsArray(i).commModality = EPS_LAN) Then
+            If (printersSettingsArray(i).Installed = True) And (printersSettingsArray(i).commModality = MelreRa.enumEPS_COMM_MODALITY.COMM_SOCKET) Then
                 PrinterIPAddress = printersSettingsArray(i).IPAddress
                 ' Whatever PrinterIPAddress holds after the call is stored back into the slot, but
                 ' only when the check passes. A failed check stops the save before any file is
@@ -402,9 +402,12 @@ Partial Public Class Form0_Main
         ' The folder must already exist, because its current security descriptor is read here.
         ' Only the Owner section is read and written, so the folder's access rules are not
         ' replaced.
-        Dim dSecurity As DirectorySecurity = New DirectorySecurity(settingFile, AccessControlSections.Owner)
-        dSecurity.SetOwner(windowsUser)
-        dInfo.SetAccessControl(dSecurity)
+        ' Only Windows has folder owners to set.
+        If Environment.OSVersion.Platform = PlatformID.Win32NT Then
+            Dim dSecurity As DirectorySecurity = New DirectorySecurity(settingFile, AccessControlSections.Owner)
+            dSecurity.SetOwner(windowsUser)
+            dInfo.SetAccessControl(dSecurity)
+        End If
 
 
         ' For example, C:\ProgramData\EPSON\LannoLia\Settings.xml.
@@ -660,16 +663,16 @@ Partial Public Class Form0_Main
             End If
             writer.WriteAttributeString("CashId", printersSettingsArray(i).cashId)
             writer.WriteAttributeString("JavaPOSMode", printersSettingsArray(i).JavaPOSMode)
-            If printersSettingsArray(i).commModality = EPS_SERIAL Then
+            If printersSettingsArray(i).commModality = MelreRa.enumEPS_COMM_MODALITY.COMM_SERIAL Then
                 writer.WriteAttributeString("Communication", "Serial")
                 ' The COM number is appended to the text "COM", so 3 gives "COM3".
                 tmpString = "COM" & printersSettingsArray(i).serialCOMNumber
                 writer.WriteAttributeString("Port", tmpString)
-            ElseIf printersSettingsArray(i).commModality = EPS_LAN Then
+            ElseIf printersSettingsArray(i).commModality = MelreRa.enumEPS_COMM_MODALITY.COMM_SOCKET Then
                 writer.WriteAttributeString("Communication", "LAN")
                 writer.WriteAttributeString("Port", printersSettingsArray(i).TCPPort)
             Else
-                ' Any mode other than EPS_SERIAL or EPS_LAN is saved as USB and gets no Port
+                ' Any mode other than COMM_SERIAL or COMM_SOCKET is saved as USB and gets no Port
                 ' attribute.
                 writer.WriteAttributeString("Communication", "USB")
             End If

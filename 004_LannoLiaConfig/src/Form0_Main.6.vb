@@ -404,7 +404,7 @@ Partial Public Class Form0_Main
                                                                 MelreRa.enumEPS_COMM_MODALITY.COMM_SERIAL
                                                         Case "LAN".ToUpper()
                                                             printersSettingsArray(printerNumber).commModality = _
-                                                                MelreRa.enumEPS_COMM_MODALITY.COMM_SERVER_SOCKET
+                                                                MelreRa.enumEPS_COMM_MODALITY.COMM_SOCKET
                                                         Case "USB".ToUpper()
                                                             printersSettingsArray(printerNumber).commModality = _
                                                                 MelreRa.enumEPS_COMM_MODALITY.COMM_USB
@@ -487,7 +487,7 @@ readLannoLiaXMLSettingFileError:
                                      "File Setttings.xml not found." & vbCrLf & vbCrLf & _
                                      "A new one will be created."
                 ' vbSystemModal with MsgBoxSetForeground keeps the notice above other windows.
-                MsgBox(messageBoxText, vbSystemModal + vbInformation + MsgBoxSetForeground)
+                MsgBox(messageBoxText, vbSystemModal + vbInformation + MsgBoxStyle.MsgBoxSetForeground)
                 Err.Clear()
                 firstInstalledPrinterNumber = 1
                 Exit Sub

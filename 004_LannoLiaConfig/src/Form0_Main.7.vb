@@ -84,7 +84,7 @@ Partial Public Class Form0_Main
                                         If reader.Value.ToUpper = "SERIAL" Then
                                             ' firstInstalledPrinterNumber must be a valid index
                                             ' into printersSettingsArray when this runs.
-                                            printersSettingsArray(firstInstalledPrinterNumber).commModality = enumEPS_COMM_MODALITY.EPS_COMM_SERIALE
+                                            printersSettingsArray(firstInstalledPrinterNumber).commModality = enumEPS_COMM_MODALITY.COMM_SERIAL
                                             ' Checking the radio button raises its CheckedChanged
                                             ' event, which runs showHideCommunicationFormItems.
                                             ' The two lines after it then force the serial group
@@ -93,12 +93,12 @@ Partial Public Class Form0_Main
                                             PrinterSerialPortGroupBox.Visible = True
                                             PrinterBaudRateGroupBox.Visible = True
                                         ElseIf (reader.Value.ToUpper = "TCP") Then
-                                            printersSettingsArray(firstInstalledPrinterNumber).commModality = enumEPS_COMM_MODALITY.EPS_COMM_TCP
+                                            printersSettingsArray(firstInstalledPrinterNumber).commModality = enumEPS_COMM_MODALITY.COMM_SOCKET
                                             PrinterLANRadioButton.Checked = True
                                             PrinterIPAddressGroupBox.Visible = True
                                             PrinterTCPPortGroupBox.Visible = True
                                         ElseIf (reader.Value.ToUpper = "USB") Then
-                                            printersSettingsArray(firstInstalledPrinterNumber).commModality = enumEPS_COMM_MODALITY.EPS_COMM_USB
+                                            printersSettingsArray(firstInstalledPrinterNumber).commModality = enumEPS_COMM_MODALITY.COMM_USB
                                             ' No visibility is set here. The USB layout comes only
                                             ' from the CheckedChanged handler.
                                             PrinterUSBRadioButton.Checked = True
@@ -402,7 +402,7 @@ Resume2:
     ''' Text input shows the format choice. Field separators and sync options apply only to the
     ''' Epson text format. Any other format clears file sync.
     ''' </summary>
-    Private Sub ExtensionTxt_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ExtensionTxt_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InputFileExtensionTxtRadioButton.CheckedChanged
         On Error GoTo ERROR_ExtensionTxt_CheckedChanged   ' Set up error handler.
 
         InputFileTxtFormatGroupBox.Visible = True
@@ -427,7 +427,7 @@ Resume2:
     ''' <summary>
     ''' XML input has no text format or separators, but it keeps the file sync options.
     ''' </summary>
-    Private Sub ExtensionXml_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ExtensionXml_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InputFileExtensionXmlRadioButton.CheckedChanged
         On Error GoTo ERROR_ExtensionXml_CheckedChanged   ' Set up error handler.
 
         TxtFileFieldSeparatorsGroupBox.Visible = False
@@ -447,7 +447,7 @@ Resume2:
     ''' <summary>
     ''' The hash type is only relevant while the integrity check is on.
     ''' </summary>
-    Private Sub CheckEnabled_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CheckEnabled_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FileIntegrityCheckBox.CheckedChanged
         On Error GoTo ERROR_CheckEnabled_CheckedChanged   ' Set up error handler.
 
         If FileIntegrityCheckBox.Checked Then
@@ -471,7 +471,7 @@ Resume2:
     ''' <summary>
     ''' Every output file option follows the single OutputFileCheckBox.
     ''' </summary>
-    Private Sub OutputFileManagement_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OutputFileManagement_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OutputFileCheckBox.CheckedChanged
 
         On Error GoTo ERROR_OutputFileManagement_CheckedChanged   ' Set up error handler.
 
@@ -499,7 +499,7 @@ Resume2:
     ''' hide only when all four are off. The same rule is repeated in the three handlers below, so
     ''' their condition lists must stay in step.
     ''' </summary>
-    Private Sub InputLogFileManagement_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub InputLogFileManagement_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InputLogFileManagementCheckBox.CheckedChanged
 
         On Error GoTo ERROR_InputLogFileManagement_CheckedChanged   ' Set up error handler.
 
@@ -539,7 +539,7 @@ Resume2:
         Application.Exit()
     End Sub
 
-    Private Sub OutputLogFileManagement_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OutputLogFileManagement_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OutputLogFileManagementCheckBox.CheckedChanged
 
         On Error GoTo ERROR_OutputLogFileManagement_CheckedChanged   ' Set up error handler.
 
@@ -577,7 +577,7 @@ Resume2:
         Application.Exit()
     End Sub
 
-    Private Sub ClosureLogFileManagement_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ClosureLogFileManagement_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ClosureLogFileManagementCheckBox.CheckedChanged
 
         On Error GoTo ERROR_ClosureLogFileManagement_CheckedChanged   ' Set up error handler.
 
@@ -689,7 +689,7 @@ Resume2:
     ''' The integrity and control file options exist only while file sync is on. The hash type also
     ''' needs the integrity box checked, as in CheckEnabled_CheckedChanged.
     ''' </summary>
-    Private Sub FileCheckRequired_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub FileCheckRequired_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FileSyncCheckBox.CheckedChanged
         On Error GoTo ERROR_FileCheckRequired_CheckedChanged   ' Set up error handler.
 
         If FileSyncCheckBox.Checked Then
@@ -770,7 +770,7 @@ Resume2:
     End Sub
 
 
-    Private Sub epsonFormat_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub epsonFormat_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtFileFormatEpsonRadioButton.CheckedChanged
         On Error GoTo ERROR_epsonFormat_CheckedChanged   ' Set up error handler.
 
         TxtFileFieldSeparatorsGroupBox.Visible = True
@@ -788,7 +788,7 @@ Resume2:
     ''' <summary>
     ''' This format has no field separators, and file sync is switched off with it.
     ''' </summary>
-    Private Sub ditronFormat_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ditronFormat_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtFileFormatDitronRadioButton.CheckedChanged
         On Error GoTo ERROR_ditronFormat_CheckedChanged   ' Set up error handler.
 
         TxtFileFieldSeparatorsGroupBox.Visible = False

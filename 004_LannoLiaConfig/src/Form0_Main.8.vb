@@ -400,7 +400,7 @@ WHERE_COMMON_ERRORS_TERMINATE_PROGRAM:
     ''' <summary>
     ''' Shows the output purge controls only while output file ageing is checked.
     ''' </summary>
-    Private Sub OutputFileAgeingCheckBox_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OutputFileAgeingCheckBox_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OutputFileAgeingCheckBox.CheckedChanged
         ' *************************************
         lblOutputFileMaxDays.Visible = OutputFileAgeingCheckBox.Checked
         OutputFileMaxDays.Visible = OutputFileAgeingCheckBox.Checked
@@ -422,7 +422,7 @@ WHERE_COMMON_ERRORS_TERMINATE_PROGRAM:
     ''' <summary>
     ''' Shows the log purge controls only while log file ageing is checked.
     ''' </summary>
-    Private Sub LogFileAgeingCheckBox_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub LogFileAgeingCheckBox_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LogFileAgeingCheckBox.CheckedChanged
         ' *************************************
         On Error GoTo ERR_LogFileAgeingCheckBox_CheckedChanged
         lblLogMaxDays.Visible = LogFileAgeingCheckBox.Checked
@@ -440,7 +440,7 @@ WHERE_COMMON_ERRORS_TERMINATE_PROGRAM:
         System.Windows.Forms.Application.Exit()
     End Sub
 
-    Private Sub outputFilenamePrefixSuffixComboBox_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub outputFilenamePrefixSuffixComboBox_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles outputFilenamePrefixSuffixComboBox.SelectedIndexChanged
         ' *************************************
         If outputFilenamePrefixSuffixComboBox.SelectedValue = "none" Or outputFilenamePrefixSuffixComboBox.SelectedValue = "retrospective" Then
             outputFilePrefixSuffixTextBox.Visible = False

@@ -83,7 +83,7 @@ Partial Public Class Form0_Main
     ''' ActiveX wrapper hosted on the form. It lives and is disposed with the form's control tree,
     ''' not through components.
     ''' </summary>
-    Friend WithEvents AxEpsonFPControl As AxMelreRa.AxEpsonFPControl
+    Friend WithEvents AxEpsonFPControl As AxMelreRa.AxMivolixFPControl
     Friend WithEvents resetPrinterBeforeElaborationCheckBox As System.Windows.Forms.CheckBox
     Friend WithEvents codepage437ConversionCheckBox As System.Windows.Forms.CheckBox
     Friend WithEvents enableOutputLogMsgBoxCheckBox As System.Windows.Forms.CheckBox
