@@ -11,7 +11,7 @@ dotnet build LannoLia.slnx -c Release -nologo -v q
 
 bundle() { # name, folder of its Release output
   mkdir -p out
-  (cd "$2/bin/Release/net48" && mkbundle --simple -o "$OLDPWD/out/$1.exe" "$1.exe" --deps -L . -L /usr/lib/mono/4.5 \
+  (cd "$2/bin/Release/net48" && mkbundle --simple -o "$OLDPWD/out/$1.exe" "$1.exe" $(ls *.dll 2>/dev/null) --deps -L . -L /usr/lib/mono/4.5 \
      --machine-config /etc/mono/4.5/machine.config --config /etc/mono/config >/dev/null)
 }
 bundle LannoLiaSpv 005_LannoLiaSpv/src

@@ -1,7 +1,7 @@
 Namespace LannoLia
 Partial Public Class DgfeForm
     Inherits System.Windows.Forms.Form
-    Dim FiscalPrinter As New AxMelreRa.AxEpsonFPControl
+    Dim FiscalPrinter As New AxMelreRa.AxMivolixFPControl
 
     Public Sub New()
         MyBase.New()

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-Imports AxMelreRa.AxEpsonFPControl
+Imports AxMelreRa.AxMivolixFPControl
 Imports System.IO
 Imports System.Xml
 
@@ -29,7 +29,7 @@ Partial Public Class Form1
         Dim Arg(20) As Object
         Dim Result As OPERATION_RESULT
         Dim Printer As Integer
-        Dim LocOpRes As MelreRa.enumEPS_OP_RETVALUE = MelreRa.enumEPS_OP_RETVALUE.OP_RET_OK
+        Dim LocOpRes As MelreRa.enumEPS_OP_RETVALUE = MelreRa.enumEPS_OP_RETVALUE.EPS_OP_SUCCESS
         Dim FromPage, ToPage, counter As Integer
         Dim PropertyName, PropertyValue As String
         Dim PrinterCase As String
@@ -231,7 +231,7 @@ Partial Public Class Form1
             '
             '***** Handling of eventual occured error ************************************************
             '
-            If LocOpRes <> MelreRa.enumEPS_OP_RETVALUE.OP_RET_OK Then
+            If LocOpRes <> MelreRa.enumEPS_OP_RETVALUE.EPS_OP_SUCCESS Then
                 Result.ReceiptResult = LocOpRes
                 Result.OcxDriverResult = LocOpRes
                 Result.PrinterResult = PrinterCmd.LastEERR
@@ -243,7 +243,7 @@ Partial Public Class Form1
         '***** Set a general OCX Driver Error *********************************************************
         '
         If Result.ReceiptResult = 0 Then
-            If LocOpRes <> MelreRa.enumEPS_OP_RETVALUE.OP_RET_OK Then Result.ReceiptResult = 101
+            If LocOpRes <> MelreRa.enumEPS_OP_RETVALUE.EPS_OP_SUCCESS Then Result.ReceiptResult = 101
         End If
         PrinterCommandManagement_Txt = Result
         Exit Function
@@ -379,7 +379,7 @@ LeaveProgram:
         Dim Arg(20) As Object
         Dim Result As OPERATION_RESULT
         Dim Printer As Integer
-        Dim LocOpRes As MelreRa.enumEPS_OP_RETVALUE = MelreRa.enumEPS_OP_RETVALUE.OP_RET_OK
+        Dim LocOpRes As MelreRa.enumEPS_OP_RETVALUE = MelreRa.enumEPS_OP_RETVALUE.EPS_OP_SUCCESS
         Dim Flags As String
         '
         '********* Gestione Errori ************************************************************************************************
@@ -397,7 +397,7 @@ LeaveProgram:
         '********* Reading and printing commands from input File If Communication is OK ********************************************
         '
         LastPrnDate = DateTime.Now
-        Do While InputFile.Read And LocOpRes = MelreRa.enumEPS_OP_RETVALUE.OP_RET_OK
+        Do While InputFile.Read And LocOpRes = MelreRa.enumEPS_OP_RETVALUE.EPS_OP_SUCCESS
             ' DoEvents keeps the window responsive between commands, but it also lets other event
             ' handlers run in the middle of a document.
             Application.DoEvents()
@@ -655,7 +655,7 @@ LeaveProgram:
                 '
                 '************* Handling of eventual occured error ***************************************************************
                 '
-                If LocOpRes <> MelreRa.enumEPS_OP_RETVALUE.OP_RET_OK Then
+                If LocOpRes <> MelreRa.enumEPS_OP_RETVALUE.EPS_OP_SUCCESS Then
                     Result.ReceiptResult = LocOpRes
                     Result.OcxDriverResult = LocOpRes
                     Result.PrinterResult = PrinterCmd.LastEERR
@@ -669,7 +669,7 @@ LeaveProgram:
         '********* Set a generic Ocx Driver Error *********************************************************************************
         '
         If Result.ReceiptResult = 0 Then
-            If LocOpRes <> MelreRa.enumEPS_OP_RETVALUE.OP_RET_OK Then Result.ReceiptResult = 101
+            If LocOpRes <> MelreRa.enumEPS_OP_RETVALUE.EPS_OP_SUCCESS Then Result.ReceiptResult = 101
         End If
 LeaveFunction:
         PrinterFiscalDocument_Xml = Result

@@ -272,13 +272,13 @@ L1:
         Select Case CommandType
             Case "FiscalReceipt"
                 OutputFile.WriteStartElement("ReceiptReport")
-                If NumPrinter < 0 Then
+                If NumPrinter < 1 Then
                     OutputFile.WriteAttributeString("Printer", "?")
                     OutputFile.WriteAttributeString("CashDesk", "?")
                 Else
                     ' The value is converted implicitly without Str, so the XML attribute has no
-                    ' leading space: printer 3 gives Printer="3". Here "?" is written only for a
-                    ' negative NumPrinter.
+                    ' leading space: printer 3 gives Printer="3". "?" is written for a NumPrinter
+                    ' below 1.
                     OutputFile.WriteAttributeString("Printer", NumPrinter)
                     OutputFile.WriteAttributeString("CashDesk", Printer(NumPrinter - 1).CashId)
                 End If
@@ -294,7 +294,7 @@ L1:
 
             Case "FiscalDocument"
                 OutputFile.WriteStartElement("FiscalDocumentReport")
-                If NumPrinter < 0 Then
+                If NumPrinter < 1 Then
                     OutputFile.WriteAttributeString("Printer", "?")
                     OutputFile.WriteAttributeString("CashDesk", "?")
                 Else
@@ -312,7 +312,7 @@ L1:
 
             Case "VoidFiscalReceipt"
                 OutputFile.WriteStartElement("VoidReceiptReport")
-                If NumPrinter < 0 Then
+                If NumPrinter < 1 Then
                     OutputFile.WriteAttributeString("Printer", "?")
                     OutputFile.WriteAttributeString("CashDesk", "?")
                 Else
@@ -328,7 +328,7 @@ L1:
 
             Case "CloseFiscalReceipt"
                 OutputFile.WriteStartElement("CloseReceiptReport")
-                If NumPrinter < 0 Then
+                If NumPrinter < 1 Then
                     OutputFile.WriteAttributeString("Printer", "?")
                     OutputFile.WriteAttributeString("CashDesk", "?")
                 Else
@@ -344,7 +344,7 @@ L1:
 
             Case "FiscalReport"
                 OutputFile.WriteStartElement("ReportReport")
-                If NumPrinter < 0 Then
+                If NumPrinter < 1 Then
                     OutputFile.WriteAttributeString("Printer", "?")
                     OutputFile.WriteAttributeString("CashDesk", "?")
                 Else
@@ -355,9 +355,9 @@ L1:
                     OutputFile.WriteAttributeString("Result", "Ok")
                     OutputFile.WriteAttributeString("Time", LastPrnDate)
 
-                    ' The XML report chooses its counters from PrinterCmd.LastOPCode. Codes other
-                    ' than 2001, 3001 and 3002 add no counter attributes.
-                    Select Case PrinterCmd.LastOPCode
+                    ' The counters written depend on LastRepCode, as in the text report. Codes
+                    ' other than 2001, 3001 and 3002 add no counter attributes.
+                    Select Case LastRepCode
                         Case 2001
                             OutputFile.WriteAttributeString("NonFiscalReceiptNum", LastNumSNF)
                         Case 3001
@@ -371,7 +371,7 @@ L1:
                 End If
             Case "NotFiscalReceipt"
                 OutputFile.WriteStartElement("NotFiscalReceiptReport")
-                If NumPrinter < 0 Then
+                If NumPrinter < 1 Then
                     OutputFile.WriteAttributeString("Printer", "?")
                     OutputFile.WriteAttributeString("CashDesk", "?")
                 Else
@@ -385,7 +385,7 @@ L1:
 
             Case "Command"
                 OutputFile.WriteStartElement("Command")
-                If NumPrinter < 0 Then
+                If NumPrinter < 1 Then
                     OutputFile.WriteAttributeString("Printer", "?")
                     OutputFile.WriteAttributeString("CashDesk", "?")
                 Else
@@ -399,7 +399,7 @@ L1:
 
             Case Else
                 OutputFile.WriteStartElement("Not Managed")
-                If NumPrinter < 0 Then
+                If NumPrinter < 1 Then
                     OutputFile.WriteAttributeString("Printer", "?")
                     OutputFile.WriteAttributeString("CashDesk", "?")
                 Else

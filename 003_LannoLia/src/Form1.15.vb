@@ -419,7 +419,7 @@ MyExitLine:
             FileOutTxt = "FileName=" & InputFileInfo.FilePathAndName & InputFileSeparator
             FileOutTxt = FileOutTxt & "Time=" & Now
             MyStreamWriter.WriteLine(FileOutTxt)
-            MyStreamWriter.WriteLine(Messages.INPUT_FILE_MISSING)
+            MyStreamWriter.WriteLine(Messages.INPUT_FILE_MISSING(Language))
         End If
         MyStreamWriter.WriteLine("*********************************************")
         MyStreamWriter.Close()

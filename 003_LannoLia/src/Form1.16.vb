@@ -120,7 +120,7 @@ ExitApp_GetPrinterStatus:
                 Select Case Printer(PrnIndex).Model
                     Case "FP210", "FP260", "FP285"
                     Case Else
-                        PrinterCmd.ExtendedLicenseGraphic = "FPEXTENDEDGRAPHIC"
+                        PrinterCmd.ExtendedGraphicLicense = "FPEXTENDEDGRAPHIC"
                         ReDim Buffer(ERROR_CreateOutputFile_Txt - 1)
                         ' FileLen is Long but the control takes an Integer. CInt raises an
                         ' overflow for files over 2,147,483,647 bytes, which reaches the handler

@@ -67,5 +67,19 @@ exitRtn:
 
     End Function
 
+    ''' <summary>
+    ''' Calls the control's op named OcxCommand with as many leading elements of the Parameters
+    ''' array as the op takes; the rest of the array is padding. An unknown op name or a failing
+    ''' call is handled by the caller's error handler.
+    ''' </summary>
+    Private Function SendOcxCommand(ByVal OcxCommand As String, ByRef Parameters As Object) As MelreRa.enumEPS_OP_RETVALUE
+
+        Dim OcxMethod As System.Reflection.MethodInfo = PrinterCmd.GetType.GetMethod(OcxCommand, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
+        Dim Args(OcxMethod.GetParameters.Length - 1) As Object
+        Array.Copy(Parameters, Args, Args.Length)
+        SendOcxCommand = CallByName(PrinterCmd, OcxMethod.Name, CallType.Method, Args)
+
+    End Function
+
 End Class
 End Namespace

@@ -37,7 +37,7 @@ Partial Public Class Form1
             Case "EuroSettings"
                 ReadProperty = PrinterCmd.EuroSettings
             Case "ExtendedLicenseGraphic"
-                ReadProperty = PrinterCmd.ExtendedLicenseGraphic
+                ReadProperty = PrinterCmd.ExtendedGraphicLicense
             Case "ExtendedLicenseTicketing"
                 ReadProperty = PrinterCmd.ExtendedLicenseTicketing
             Case "Major"
@@ -357,7 +357,7 @@ ExitProcedure:
                 PrinterCmd.EuroSettings = CType(SetValue, MelreRa.enumEPS_EUROSETTINGS)
             Case "ExtendedLicenseGraphic"
                 ' A Nothing value stays Nothing for the String properties.
-                PrinterCmd.ExtendedLicenseGraphic = CType(SetValue, String)
+                PrinterCmd.ExtendedGraphicLicense = CType(SetValue, String)
             Case "ExtendedLicenseTicketing"
                 PrinterCmd.ExtendedLicenseTicketing = CType(SetValue, String)
             Case "RemotePrinterIPAddress"

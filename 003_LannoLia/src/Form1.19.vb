@@ -258,7 +258,7 @@ ERROR_WaitForOcx_NoResume:
 				' second call with the same printer changes nothing.
 				If CDbl(Port.Substring(3, Port.Length - 3)) <> PrinterCmd.COMPort Then
 					PrinterCmd.PortClose()
-					PrinterCmd.COMM_Modality = enumEPS_COMM_MODALITY.EPS_COMM_SERIALE
+					PrinterCmd.COMM_Modality = enumEPS_COMM_MODALITY.COMM_SERIAL
 					PrinterCmd.COMPort = CShort(Port.Substring(3, Port.Length - 3))
 					PrinterCmd.Settings = [Global].Printer(PrnIndex).BaudRate & "n,8,1"
 					PrinterCmd.PortOpen()
@@ -266,7 +266,7 @@ ERROR_WaitForOcx_NoResume:
 
 			Else
 
-				PrinterCmd.COMM_Modality = enumEPS_COMM_MODALITY.EPS_COMM_SERIALE
+				PrinterCmd.COMM_Modality = enumEPS_COMM_MODALITY.COMM_SERIAL
 				Port = [Global].Printer(PrnIndex).Port ' aggiunta modifica per maggiore automatismo impostazione porta
 				PrinterCmd.COMPort = CShort(Port.Substring(3, Port.Length - 3))
 				PrinterCmd.Settings = [Global].Printer(PrnIndex).BaudRate & "n,8,1"
@@ -288,13 +288,13 @@ ERROR_WaitForOcx_NoResume:
 				' numeric. Values above 32767 overflow CShort, raise an error, and the handler
 				' exits the application.
 				If PrinterCmd.RemotePrinterTCPPortNumber <> CDbl([Global].Printer(PrnIndex).Port) Or PrinterCmd.RemotePrinterIPAddress <> [Global].Printer(PrnIndex).Address Then
-					PrinterCmd.COMM_Modality = enumEPS_COMM_MODALITY.EPS_COMM_SOCKET
+					PrinterCmd.COMM_Modality = enumEPS_COMM_MODALITY.COMM_SOCKET
 					PrinterCmd.RemotePrinterTCPPortNumber = CShort([Global].Printer(PrnIndex).Port)
 					PrinterCmd.RemotePrinterIPAddress = [Global].Printer(PrnIndex).Address
 					PrinterCmd.SocketOpen()
 				End If
 			Else 'terzo punto socket chiuso aprire con nuovi parametri
-				PrinterCmd.COMM_Modality = enumEPS_COMM_MODALITY.EPS_COMM_SOCKET
+				PrinterCmd.COMM_Modality = enumEPS_COMM_MODALITY.COMM_SOCKET
 				PrinterCmd.RemotePrinterTCPPortNumber = CShort([Global].Printer(PrnIndex).Port)
 				PrinterCmd.RemotePrinterIPAddress = [Global].Printer(PrnIndex).Address
 				PrinterCmd.SocketOpen()

@@ -41,7 +41,7 @@ Partial Public Class Form1
         Me.lastDgfeData = New System.Windows.Forms.Button
         Me.hideWindow = New System.Windows.Forms.Button
         Me.AxWinsock1 = New AxMSWinsockLib.AxWinsock
-        Me.PrinterCmd = New AxMelreRa.AxEpsonFPControl
+        Me.PrinterCmd = New AxMelreRa.AxMivolixFPControl
         CType(Me.AxWinsock1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.PrinterCmd, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
@@ -186,6 +186,7 @@ Partial Public Class Form1
         'DgfeBox
         '
         Me.DgfeBox.Font = New System.Drawing.Font("Courier New", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.DgfeBox.ForeColor = System.Drawing.SystemColors.WindowText
         Me.DgfeBox.ItemHeight = 16
         Me.DgfeBox.Location = New System.Drawing.Point(80, 112)
         Me.DgfeBox.Name = "DgfeBox"

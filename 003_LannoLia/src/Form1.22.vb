@@ -40,6 +40,25 @@ Partial Public Class Form1
         Dim PaymentResult As Integer
         Dim EftReceiptResult As Integer
     End Structure
+
+    ' Input File Kind
+    Private Enum FileType
+        TXT_FILE
+        XML_FILE
+    End Enum
+
+    ' Input File Command Type
+    Private Structure INPUT_FILE_COMMAND
+        Dim FileKind As FileType
+        Dim FileName As String
+        Dim FilePath As String
+        Dim FilePathAndName As String
+        Dim CheckName As String
+        Dim CheckPath As String
+        Dim CheckPathAndName As String
+        Dim CommandKind As String
+        Dim Printer As Integer
+    End Structure
 #End Region
 
 
@@ -162,7 +181,7 @@ NotifyIcon_MouseDown_Error:
             LastPrnDate = ReadProperty("LastDate")
             LastNumSNF = ReadProperty("LastNumSNF")
 
-            If OperationResult = MelreRa.enumEPS_OP_RETVALUE.OP_RETVALUE_NO_ERROR Then
+            If OperationResult = MelreRa.enumEPS_OP_RETVALUE.EPS_OP_SUCCESS Then
                 'Successful
                 lblWarning2.Text = ""
             Else
@@ -230,7 +249,7 @@ openDrawer_Click_Error:
             ' lngNumSFC
             LastNumSF = ReadProperty("LastNumSF")
 
-            If OperationResult = MelreRa.enumEPS_OP_RETVALUE.OP_RETVALUE_NO_ERROR Then
+            If OperationResult = MelreRa.enumEPS_OP_RETVALUE.EPS_OP_SUCCESS Then
                 'Successful
                 Dim CurrDgfeNum As Integer
                 ' The journal receipt read is one less than the number returned. For example, 15
@@ -245,7 +264,7 @@ openDrawer_Click_Error:
                     ' Now Implemented:
                     ' strDatOra
                     LastPrnDate = ReadProperty("LastDate")
-                    If OperationResult = MelreRa.enumEPS_OP_RETVALUE.OP_RETVALUE_NO_ERROR Then
+                    If OperationResult = MelreRa.enumEPS_OP_RETVALUE.EPS_OP_SUCCESS Then
                         Dim CurrDate As Date
                         ' The printer's date string is parsed with the current culture. The day,
                         ' month and year taken from it select the journal day.
@@ -262,7 +281,7 @@ openDrawer_Click_Error:
                         ' Now Implemented:
                         ' lngNumSFC
                         ' strDatOra
-                        If OperationResult = MelreRa.enumEPS_OP_RETVALUE.OP_RETVALUE_NO_ERROR Then
+                        If OperationResult = MelreRa.enumEPS_OP_RETVALUE.EPS_OP_SUCCESS Then
                             'Successful
                             lblWarning2.Text = ""
                         Else

@@ -143,12 +143,12 @@ Partial Public Class Form1
                                     Case "InputFilePath"
                                         InputFilePath = readXml.Value
                                         ' The empty check is needed because Substring(Length - 1)
-                                        ' on an empty string raises an error. A trailing backslash
+                                        ' on an empty string raises an error. A trailing separator
                                         ' is added so that a file name can be appended directly.
-                                        ' For example, "C:\In" becomes "C:\In\".
+                                        ' For example, "C:\In" becomes "C:\In\" on Windows.
                                         If InputFilePath <> "" Then
                                             If InputFilePath.Substring(InputFilePath.Length - 1, 1) <> "\" Then
-                                                InputFilePath += "\"
+                                                InputFilePath += IO.Path.DirectorySeparatorChar
                                             End If
                                         End If
                                     Case "Separator"
@@ -222,7 +222,7 @@ Partial Public Class Form1
                                         OutputFilePath = readXml.Value
                                         If OutputFilePath <> "" Then
                                             If OutputFilePath.Substring(OutputFilePath.Length - 1, 1) <> "\" Then
-                                                OutputFilePath += "\"
+                                                OutputFilePath += IO.Path.DirectorySeparatorChar
                                             End If
                                         End If
                                 End Select
@@ -242,7 +242,7 @@ Partial Public Class Form1
                                         OutputLogFilePath = readXml.Value
                                         If OutputLogFilePath <> "" Then
                                             If OutputLogFilePath.Substring(OutputLogFilePath.Length - 1, 1) <> "\" Then
-                                                OutputLogFilePath += "\"
+                                                OutputLogFilePath += IO.Path.DirectorySeparatorChar
                                             End If
                                         End If
                                     Case "OutputLogFileName"
@@ -263,7 +263,7 @@ Partial Public Class Form1
                                         InputLogFilePath = readXml.Value
                                         If InputLogFilePath <> "" Then
                                             If InputLogFilePath.Substring(InputLogFilePath.Length - 1, 1) <> "\" Then
-                                                InputLogFilePath += "\"
+                                                InputLogFilePath += IO.Path.DirectorySeparatorChar
                                             End If
                                         End If
                                     Case "InputLogFileName"
@@ -281,7 +281,7 @@ Partial Public Class Form1
                                         ClosureLogFilePath = readXml.Value
                                         If ClosureLogFilePath <> "" Then
                                             If ClosureLogFilePath.Substring(ClosureLogFilePath.Length - 1, 1) <> "\" Then
-                                                ClosureLogFilePath += "\"
+                                                ClosureLogFilePath += IO.Path.DirectorySeparatorChar
                                             End If
                                         End If
                                     Case "ClosureLogFileName"

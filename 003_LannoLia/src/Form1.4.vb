@@ -951,7 +951,7 @@ Close_Application:
         If OperationResult.PaymentResult <> 0 Then
             If posRecRow(0) = "PRINT" Then
                 Dim statusPrint As MelreRa.enumEPS_OP_RETVALUE = PrintEftReceipt(1, prtIndex)
-                If statusPrint <> MelreRa.enumEPS_OP_RETVALUE.EPS_OPERATION_OK Then
+                If statusPrint <> MelreRa.enumEPS_OP_RETVALUE.EPS_OP_SUCCESS Then
                     OperationResult.EftReceiptResult = 204
                 End If
             End If

@@ -252,7 +252,7 @@ Partial Public Class Form1
                                 If posRecRow(0) = "PRINT" Then
                                     OcxResult = PrintEftRows(Ope, PrinterIndex, CorFrmRowsNumber) 'Print electronic receipt
                                 End If
-                                If OcxResult = MelreRa.enumEPS_OP_RETVALUE.EPS_OP_RET_OK Then
+                                If OcxResult = MelreRa.enumEPS_OP_RETVALUE.EPS_OP_SUCCESS Then
                                     ' Slot 0 can still hold an Arg0 value left by a directIO
                                     ' element, so the last operator number is put back before the
                                     ' subtotal call.
@@ -265,7 +265,7 @@ Partial Public Class Form1
                                 End If
                             End If
 
-                            If OcxResult = MelreRa.enumEPS_OP_RETVALUE.EPS_OP_RET_OK Then
+                            If OcxResult = MelreRa.enumEPS_OP_RETVALUE.EPS_OP_SUCCESS Then
                                 OcxResult = DirectOcxCommand(PrinterIndex, "opPaymentLight", OcxMethodParameters)
                                 ' Date, fiscal receipt number and the closing flag are read back
                                 ' after every payment call, even a failed one.
@@ -273,7 +273,7 @@ Partial Public Class Form1
                                 LastNumSF = CType(ReadProperty("LastNumSF"), Long)
                                 LastIsPaymentLightGlobal = CType(ReadProperty("LastIsPaymentLightGlobal"), Boolean)
                             End If
-                            If OcxResult = MelreRa.enumEPS_OP_RETVALUE.EPS_OP_RET_OK Then
+                            If OcxResult = MelreRa.enumEPS_OP_RETVALUE.EPS_OP_SUCCESS Then
                                 ' The pending graphic coupon is printed only after the payment
                                 ' that closes the receipt, as reported by
                                 ' LastIsPaymentLightGlobal. A partial payment leaves it pending.
@@ -354,7 +354,7 @@ Partial Public Class Form1
                             OcxResult = DirectOcxCommand(PrinterIndex, "opVoidTot", OcxMethodParameters)
                             LastPrnDate = CType(ReadProperty("LastDate"), String)
                             LastNumSF = CType(ReadProperty("LastNumSF"), Long)
-                            If OcxResult = MelreRa.enumEPS_OP_RETVALUE.EPS_OP_RET_OK Then
+                            If OcxResult = MelreRa.enumEPS_OP_RETVALUE.EPS_OP_SUCCESS Then
                                 If SendGraphicFileActiv = True Then
                                     SendGraphicFileActiv = False
                                     GraphicCouponPrinting(PrinterIndex, OcxMethodParameters(0), GraphicFile)
@@ -483,7 +483,7 @@ Partial Public Class Form1
                             ' happens after the closing payment or after a void. A failed
                             ' activation stops the loop like any other driver error.
                             OcxResult = GraphicCouponActivation(PrinterIndex, OcxMethodParameters(0), GraphicFile)
-                            If OcxResult = MelreRa.enumEPS_OP_RETVALUE.EPS_OP_RET_OK Then
+                            If OcxResult = MelreRa.enumEPS_OP_RETVALUE.EPS_OP_SUCCESS Then
                                 SendGraphicFileActiv = True
                             End If
                         End If
@@ -575,7 +575,7 @@ Partial Public Class Form1
                 ' failure here is reported as 204 in EftReceiptResult, while ReceiptResult stays
                 ' 0.
                 OcxResult = PrintEftReceipt(Ope, PrinterIndex) 'Print electronic receipt
-                If OcxResult <> MelreRa.enumEPS_OP_RETVALUE.EPS_OP_RET_OK Then
+                If OcxResult <> MelreRa.enumEPS_OP_RETVALUE.EPS_OP_SUCCESS Then
                     result.EftReceiptResult = 204
                 End If
             End If

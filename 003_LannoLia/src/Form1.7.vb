@@ -30,6 +30,7 @@ Partial Public Class Form1
         ' This is reset for each input file, so a coupon activated by an earlier file that never
         ' reached a total or void is not printed.
         SendGraphicFileActiv = False
+        k = InputFileInfo.Printer - 1
         inData = InputFile.ReadLine()
    
         ' ReadLine returns Nothing at end of file, and VB compares Nothing equal to "", so the

@@ -24,7 +24,7 @@ Partial Public Class Form1
 		Dim riga As String
 		Dim temp() As String
 		Dim Result As OPERATION_RESULT
-		Dim Ope As enumEPS_OP_RETVALUE = enumEPS_OP_RETVALUE.OP_RV_OK
+		Dim Ope As enumEPS_OP_RETVALUE = enumEPS_OP_RETVALUE.EPS_OP_SUCCESS
 
 		Dim ArgLine() As Object = {"", "", "", "", "", "", "", "", "", "", "", "", "", "", "", "", "", "", "", "", ""}
 		Dim IsNonFiscalStarted As Boolean
@@ -200,7 +200,7 @@ Partial Public Class Form1
 			End Select
 			' The first driver failure stops the file. The driver code becomes the result, and the
 			' printer's own error comes from LastEERR.
-			If Ope <> enumEPS_OP_RETVALUE.OP_RV_OK Then
+			If Ope <> enumEPS_OP_RETVALUE.EPS_OP_SUCCESS Then
 				Result.ReceiptResult = Ope
 				Result.OcxDriverResult = Ope
 				Result.PrinterResult = PrinterCmd.LastEERR
@@ -211,7 +211,7 @@ Partial Public Class Form1
 
 		' A failed last operation never leaves the result at 0.
 		If Result.ReceiptResult = 0 Then
-			If Ope <> enumEPS_OP_RETVALUE.OP_RV_OK Then
+			If Ope <> enumEPS_OP_RETVALUE.EPS_OP_SUCCESS Then
 				Result.ReceiptResult = 101
 			End If
 		End If
@@ -327,7 +327,7 @@ EXIT_PrinterCommandManagement:
 		'       <- Result          (variable containing the operation result returned by all the printer interfaces)
 		'
 		Dim Result As OPERATION_RESULT
-		Dim Ope As enumEPS_OP_RETVALUE = enumEPS_OP_RETVALUE.OP_RV_OK
+		Dim Ope As enumEPS_OP_RETVALUE = enumEPS_OP_RETVALUE.EPS_OP_SUCCESS
 		Dim Com As Integer
 
 		Dim OcxMethod As String
@@ -371,7 +371,7 @@ EXIT_PrinterCommandManagement:
 		LastPrnDate = DateTime.Now
 
 		' Print the current receipt
-		Do While Not (InputFile.Read = False) And Ope = enumEPS_OP_RETVALUE.OP_RV_OK
+		Do While Not (InputFile.Read = False) And Ope = enumEPS_OP_RETVALUE.EPS_OP_SUCCESS
 			' Keeps the window responsive, including the form shown during the journal read.
 			Application.DoEvents()
 			If InputFile.NodeType = XmlNodeType.Element Then
@@ -495,7 +495,7 @@ EXIT_PrinterCommandManagement:
 							DgfeForm.Show()
 							Ope = ReadDgfeByDates(PrinterId, Arg0, stDay, stMonth, stYear, endDay, endMonth, endYear)
 							DgfeForm.Close()
-							If Ope = enumEPS_OP_RETVALUE.OP_RV_OK Then
+							If Ope = enumEPS_OP_RETVALUE.EPS_OP_SUCCESS Then
 								On Error GoTo ERR_PrinterCommandManagement_Xml
 								' An empty fileName writes no file.
 								If FileName <> "" Then
@@ -535,7 +535,7 @@ EXIT_PrinterCommandManagement:
 							Ope = DirectOcxCommand(PrinterId, "opReadDGFEState", ArgLine)
 							' The journal values are replaced only on success. The report below is
 							' still written when the read fails, and the loop stops after it.
-							If Ope = enumEPS_OP_RETVALUE.OP_RV_OK Then
+							If Ope = enumEPS_OP_RETVALUE.EPS_OP_SUCCESS Then
 								DgfePerc = ReadProperty("LastDGFEUtil")
 								DgfeNum = ReadProperty("LastDGFENum")
 							End If
@@ -556,7 +556,7 @@ EXIT_PrinterCommandManagement:
 							End If
 						End If
 				End Select
-				If Ope <> enumEPS_OP_RETVALUE.OP_RV_OK Then
+				If Ope <> enumEPS_OP_RETVALUE.EPS_OP_SUCCESS Then
 					Result.ReceiptResult = Ope
 					Result.OcxDriverResult = Ope
 					Result.PrinterResult = PrinterCmd.LastEERR
@@ -566,7 +566,7 @@ EXIT_PrinterCommandManagement:
 		Loop
 
 		If Result.ReceiptResult = 0 Then
-			If Ope <> enumEPS_OP_RETVALUE.OP_RV_OK Then
+			If Ope <> enumEPS_OP_RETVALUE.EPS_OP_SUCCESS Then
 				Result.ReceiptResult = 101
 			End If
 		End If

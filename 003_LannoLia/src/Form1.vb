@@ -101,10 +101,6 @@ Partial Public Class Form1
 
     '-------------variabili utilizzate per la verifica delle proprietà dell'OCX---------------------------
     Private OcxPropertyCounter As Integer
-    Private Structure OCX_PROPERTY
-        Public nameProp As String
-        Public valueProp As String
-    End Structure
     '-------------variabili utilizzate per la verifica delle proprietà dell'OCX---------------------------
     Dim OcxProperty(150) As OCX_PROPERTY
 
@@ -215,7 +211,7 @@ Partial Public Class Form1
     Friend WithEvents hideWindow As System.Windows.Forms.Button
     Friend WithEvents SocketQpay As AxMSWinsockLib.AxWinsock
     Friend WithEvents AxWinsock1 As AxMSWinsockLib.AxWinsock
-    Friend WithEvents PrinterCmd As AxMelreRa.AxEpsonFPControl
+    Friend WithEvents PrinterCmd As AxMelreRa.AxMivolixFPControl
 #End Region
 
 End Class

@@ -4,7 +4,8 @@
 // writes every printed line to a text file standing for the paper roll (MELRERA_PAPER_ROLL, else
 // MelreRaPaperRoll.txt in the working directory), answers through the Last* properties, and raises
 // FPError to the sinks advised on its connection point when an operation fails. Its serial identity
-// is fixed: RT printer 99MEM123456 (OEM 99, RT device type M, model EM, fiscal number 123456).
+// is fixed: RT printer 99MEM123456 (OEM 99, RT device type M, model EM, fiscal number 123456), on
+// serial port COM1, USB address 1, or any LAN address with a TCP port above 0.
 using System;
 using System.Collections.Generic;
 using System.Globalization;
@@ -98,7 +99,8 @@ namespace MelreRa
 		public short TimeoutOP { get; set; }
 		public short UsbAddress { get; set; }
 
-		public void PortOpen() { portOpen = true; }
+		// The printer sits on serial port COM1 and USB address 1; nothing answers elsewhere.
+		public void PortOpen() { portOpen = COMPort == 1; }
 		public void PortClose() { portOpen = false; }
 		public bool PortIsOpen() { return portOpen; }
 		public int SocketOpen()
@@ -109,7 +111,7 @@ namespace MelreRa
 		}
 		public void SocketClose() { socketOpen = false; }
 		public bool SocketIsOpen(int Socket) { return socketOpen; }
-		public void UsbOpen() { usbOpen = true; }
+		public void UsbOpen() { usbOpen = UsbAddress == 1; }
 		public void UsbClose() { usbOpen = false; }
 		public bool UsbIsOpen() { return usbOpen; }
 

@@ -30,8 +30,15 @@ Public Class LannoLiaSpvTests
         started.Add(p)
     End Sub
 
+    ' Under Mono a process that ends while the watchdog scans the list makes its name unreadable
+    ' (InvalidOperationException before anything is started or logged): the call is made again.
     Private Function Invoke(name As String, ParamArray args As Object()) As Object
-        Return GetType(LannoLiaSpv.Form1).GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(spv, args)
+        Dim method = GetType(LannoLiaSpv.Form1).GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic)
+        Try
+            Return method.Invoke(spv, args)
+        Catch ex As TargetInvocationException When TypeOf ex.InnerException Is InvalidOperationException
+            Return method.Invoke(spv, args)
+        End Try
     End Function
 
     <Fact>

@@ -17,6 +17,7 @@ namespace MelreRa.Tests
                 form.Show();
                 Application.DoEvents();
 
+                printer.COMPort = 1;
                 printer.PortOpen();
                 Assert.True(printer.PortIsOpen());
                 Assert.Equal(enumEPS_OP_RETVALUE.EPS_OP_SUCCESS, printer.opReadStato(1));
