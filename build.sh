@@ -27,7 +27,8 @@ runner=~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.ex
 passed=0; failed=0
 for dll in tests/*/bin/Release/net48/*.Tests.dll; do
   set +e
-  xvfb-run -a mono "$runner" "$dll" -parallel none -noshadow | tee out/test.log
+  # The programs run in the it-IT culture they were written for (dates dd/MM/yyyy).
+  LANG=it_IT.UTF-8 timeout 1800 xvfb-run -a mono "$runner" "$dll" -parallel none -noshadow | tee out/test.log
   set -e
   read -r t e f s < <(sed -n 's/.*Total: \([0-9]*\), Errors: \([0-9]*\), Failed: \([0-9]*\), Skipped: \([0-9]*\).*/\1 \2 \3 \4/p' out/test.log)
   passed=$((passed + ${t:-0} - ${e:-1} - ${f:-0} - ${s:-0})); failed=$((failed + ${e:-1} + ${f:-0}))
