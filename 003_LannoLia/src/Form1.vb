@@ -113,8 +113,12 @@ Partial Public Class Form1
     ''' </summary>
     <STAThread()> _
     Public Shared Sub Main()
-        ' Runs the message loop until the form closes.
-        Application.Run(New Form1)
+        ' Runs the message loop until the form closes. Mono raises ObjectDisposedException when
+        ' Form1_Load itself ends the program (SingleShot, exit command, no printer): it has ended.
+        Try
+            Application.Run(New Form1)
+        Catch ex As ObjectDisposedException
+        End Try
     End Sub
 
     Public Sub New()
