@@ -1,6 +1,5 @@
 Imports System.Net
 Imports System.Net.Sockets
-Imports System.Reflection
 Imports System.Text
 Imports System.Windows.Forms
 
@@ -32,14 +31,9 @@ Public Class LannoLiaCommandTests
         Threading.Thread.CurrentThread.CurrentCulture = culture
     End Sub
 
-    ' The shipped settings.xml with the given replacements, message boxes off and ".txt" logs
+    ' The shipped settings.xml with the given replacements and message boxes off
     Private Shared Function Settings(ParamArray changes As String()) As String
-        Dim dir As String = AppDomain.CurrentDomain.BaseDirectory
-        Do Until Directory.Exists(Path.Combine(dir, "003_LannoLia"))
-            dir = Path.GetDirectoryName(dir.TrimEnd(Path.DirectorySeparatorChar))
-        Loop
-        Dim text As String = File.ReadAllText(Path.Combine(dir, "003_LannoLia", "src", "settings.xml"))
-        text = text.Replace("MsgBox=""Enabled""", "MsgBox=""Disabled""").Replace("Ext=""txt""", "Ext="".txt""")
+        Dim text As String = File.ReadAllText(ShippedSettingsFile()).Replace("MsgBox=""Enabled""", "MsgBox=""Disabled""")
         For i As Integer = 0 To changes.Length - 1 Step 2
             text = text.Replace(changes(i), changes(i + 1))
         Next
@@ -54,8 +48,8 @@ Public Class LannoLiaCommandTests
         Environment.CurrentDirectory = runDir
         closer = New Timer With {.Interval = 100}
         AddHandler closer.Tick, Sub()
-                                    For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
-                                        shown.Add(CStr(box.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(box)))
+                                    For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) MessageBoxText(f) IsNot Nothing).ToList()
+                                        shown.Add(MessageBoxText(box))
                                         box.DialogResult = DialogResult.OK
                                     Next
                                 End Sub
@@ -327,16 +321,7 @@ Public Class LannoLiaCommandTests
     Public Sub SingleShotHandlesTheNamedFileAndExits()
         File.WriteAllText(Path.Combine(runDir, "settings.xml"), Settings("Mode=""FreeRunning""", "Mode=""SingleShot"""))
         File.WriteAllText(Path.Combine(runDir, "In", "Once.Xml"), "<printerFiscalReport><printXReport Ope=""1"" /></printerFiscalReport>")
-        Dim start As New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "LannoLia.exe") & """ ""In\Once.Xml""")
-        start.UseShellExecute = False
-        start.WorkingDirectory = runDir
-        start.EnvironmentVariables("MONO_IOMAP") = "all"
-        start.EnvironmentVariables("LANG") = "it_IT.UTF-8"
-        Using program As Process = Process.Start(start)
-            Dim ended As Boolean = program.WaitForExit(60000)
-            If Not ended Then program.Kill()
-            Assert.True(ended, "LannoLia stayed up after its one file")
-        End Using
+        Assert.True(RunLannoLia("""In\Once.Xml""", runDir), "LannoLia stayed up after its one file")
         Assert.Contains("Result=""Ok""", OutFile("OutOnce.Xml"))
         Assert.False(File.Exists(Path.Combine(runDir, "In", "Once.Xml")))
     End Sub

@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports System.Threading
 Imports System.Windows.Forms
 
@@ -51,10 +50,9 @@ Public Class LannoLiaConfigTests
         If failure IsNot Nothing Then Throw New Exception(failure.Message & " after: " & String.Join(" | ", shown), failure)
     End Sub
 
-    ' Mono draws MsgBox as a MessageBoxForm holding its text in msgbox_text.
     Private Sub AnswerMessageBoxes(sender As Object, e As EventArgs)
-        For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
-            shown.Add(CStr(box.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(box)))
+        For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) MessageBoxText(f) IsNot Nothing).ToList()
+            shown.Add(MessageBoxText(box))
             box.DialogResult = answer
         Next
     End Sub

@@ -20,18 +20,14 @@ Public Class LannoLiaPanelTests
         For Each folder As String In {"In", "Out", "Log"}
             Directory.CreateDirectory(Path.Combine(runDir, folder))
         Next
-        Dim dir As String = AppDomain.CurrentDomain.BaseDirectory
-        Do Until Directory.Exists(Path.Combine(dir, "003_LannoLia"))
-            dir = Path.GetDirectoryName(dir.TrimEnd(Path.DirectorySeparatorChar))
-        Loop
-        File.WriteAllText(Path.Combine(runDir, "settings.xml"), File.ReadAllText(Path.Combine(dir, "003_LannoLia", "src", "settings.xml")).Replace("Ext=""txt""", "Ext="".txt"""))
+        File.Copy(ShippedSettingsFile(), Path.Combine(runDir, "settings.xml"))
         Environment.CurrentDirectory = runDir
         ' Questions are answered Yes, other boxes OK; DiagForm is closed once shown
         closer = New Timer With {.Interval = 50}
         AddHandler closer.Tick, Sub()
                                     For Each open As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                        If open.GetType().Name = "MessageBoxForm" Then
-                                            Dim text As String = CStr(open.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(open))
+                                        Dim text As String = MessageBoxText(open)
+                                        If text IsNot Nothing Then
                                             shown.Add(text)
                                             open.DialogResult = If(text.EndsWith("?"), DialogResult.Yes, DialogResult.OK)
                                         ElseIf TypeOf open Is LannoLia.DiagForm Then

@@ -10,15 +10,6 @@ Public Class LannoLiaStartTests
 
     Private Shared ReadOnly TestsDir As String = Environment.CurrentDirectory
 
-    ' 003_LannoLia/src, found upwards from the test assembly
-    Private Shared Function SourceDir() As String
-        Dim dir As String = AppDomain.CurrentDomain.BaseDirectory
-        Do Until Directory.Exists(Path.Combine(dir, "003_LannoLia"))
-            dir = Path.GetDirectoryName(dir.TrimEnd(Path.DirectorySeparatorChar))
-        Loop
-        Return Path.Combine(dir, "003_LannoLia", "src")
-    End Function
-
     ' A fresh run folder with In, Out and Log
     Private Shared Function NewRunDir() As String
         Dim dir As String = Path.Combine(Path.GetTempPath(), "LannoLiaStart" & Guid.NewGuid.ToString("N"))
@@ -53,7 +44,7 @@ Public Class LannoLiaStartTests
     <Fact>
     Public Sub StartsOnShippedSettingsAndWaitsForCommandFiles()
         Dim runDir As String = NewRunDir()
-        File.Copy(Path.Combine(SourceDir(), "settings.xml"), Path.Combine(runDir, "settings.xml"))
+        File.Copy(ShippedSettingsFile(), Path.Combine(runDir, "settings.xml"))
         Dim form As LannoLia.Form1 = StartForm1(runDir)
         Try
             Assert.True(LannoLia.Global.FreeRunningMode)
@@ -108,15 +99,7 @@ Public Class LannoLiaStartTests
         Dim exitFile As String = Path.Combine(runDir, "In", "exit.Xml")
         File.WriteAllText(exitFile, "<applicationExit />")
 
-        Dim start As New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "LannoLia.exe") & """ """ & settingsFile & """")
-        start.UseShellExecute = False
-        start.WorkingDirectory = NewRunDir()
-        start.EnvironmentVariables("MONO_IOMAP") = "all"
-        Using program As Process = Process.Start(start)
-            Dim ended As Boolean = program.WaitForExit(60000)
-            If Not ended Then program.Kill()
-            Assert.True(ended, "LannoLia did not take the settings path and stayed up")
-        End Using
+        Assert.True(RunLannoLia("""" & settingsFile & """", NewRunDir()), "LannoLia did not take the settings path and stayed up")
         Assert.False(File.Exists(exitFile))
     End Sub
 
