@@ -28,6 +28,11 @@ Public Class LannoLiaSpvTests
         File.Copy("/bin/sleep", exe)
         Dim p = Process.Start(New ProcessStartInfo(exe, "60") With {.UseShellExecute = False})
         started.Add(p)
+        ' Start returns before the child has taken its program's name: wait until it has.
+        Dim deadline = Date.Now.AddSeconds(10)
+        While Process.GetProcessById(p.Id).ProcessName <> name AndAlso Date.Now < deadline
+            Threading.Thread.Sleep(20)
+        End While
     End Sub
 
     ' Under Mono a process that ends while the watchdog scans the list makes its name unreadable
