@@ -172,6 +172,8 @@ Partial Public Class Form1
                 If Not (components Is Nothing) Then
                     components.Dispose()
                 End If
+                ' Mono's NotifyIcon(IContainer) does not add the icon to components: it leaves the tray here.
+                NotifyIcon.Dispose()
             End If
             '------------------------------------------------------------
             MyBase.Dispose(disposing)

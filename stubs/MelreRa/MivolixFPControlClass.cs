@@ -266,7 +266,7 @@ namespace MelreRa
 				if (Year < 100) Year += 2000;
 				try { date = new DateTime(Year, Month, Day, Hour, Minute, 0); }
 				catch (ArgumentOutOfRangeException) { return ErrWrongDate; }
-				if (date < lastDocumentDate) return ErrDateBefore;
+				if (date.AddMinutes(1) <= lastDocumentDate) return ErrDateBefore;
 				if ((receipts > 0 || dayTotal != 0) && date.Date != lastDocumentDate.Date) return ErrClosureNeeded;
 				clockOffset = date - DateTime.Now;
 				return 0;

@@ -125,7 +125,8 @@ Public Class LannoLiaPanelTests
     End Sub
 
     ' The printer clock is a day behind with a receipt printed: setting it asks for the closure
-    ' (printer error 17), which runs, and the clock is then set
+    ' (printer error 17), which runs, and the clock is then set; right after a receipt it is set
+    ' again in that receipt's minute
     <Fact>
     Public Sub ClockSetFromTheComputerOffersTheClosureFirst()
         Dim yesterday As Date = Date.Now.AddDays(-1)
@@ -136,6 +137,10 @@ Public Class LannoLiaPanelTests
         Assert.Contains("CHIUSURA FISCALE N. 1", PaperRoll())
         Printer.opReadDataOra()
         Assert.Equal(Date.Now.Day, Printer.LastGG)
+        Sale("LATTE", "1,00")
+        Click(form, "SetTime_Click")
+        Assert.DoesNotContain(LannoLia.Messages.DATE_BEFORE_MSG(1), shown)
+        Assert.Equal(2, shown.FindAll(Function(m) m = LannoLia.Messages.PROG_DATE_TIME_OK_MSG(1)).Count)
     End Sub
 
     <Fact>

@@ -82,7 +82,8 @@ Public Class LannoLiaStartTests
     End Sub
 
     ' LannoLia.exe "path/Settings.xml", started elsewhere, on a Settings.xml in LannoLiaConfig's
-    ' form (UTF-16, root Settings); its input folder holds applicationExit, so it ends by itself
+    ' form (UTF-16, root Settings); its input folder holds applicationExit, so it ends by itself,
+    ' also with its icon in a tray on the display
     <Fact>
     Public Sub SettingsPathOnTheCommandLineIsRead()
         Dim runDir As String = NewRunDir()
@@ -97,10 +98,20 @@ Public Class LannoLiaStartTests
         Next
         File.WriteAllText(settingsFile, xml.Append("</Settings>").ToString, Encoding.Unicode)
         Dim exitFile As String = Path.Combine(runDir, "In", "exit.Xml")
-        File.WriteAllText(exitFile, "<applicationExit />")
 
-        Assert.True(RunLannoLia("""" & settingsFile & """", NewRunDir()), "LannoLia did not take the settings path and stayed up")
-        Assert.False(File.Exists(exitFile))
+        ' Mono finalizes in no fixed order at exit, so a tray icon left undisposed fails some runs only
+        Using tray As Process = Process.Start("trayer")
+            Threading.Thread.Sleep(1000)
+            Try
+                For run As Integer = 1 To 4
+                    File.WriteAllText(exitFile, "<applicationExit />")
+                    Assert.True(RunLannoLia("""" & settingsFile & """", NewRunDir()), "LannoLia did not take the settings path and end cleanly")
+                    Assert.False(File.Exists(exitFile))
+                Next
+            Finally
+                tray.Kill()
+            End Try
+        End Using
     End Sub
 
 End Class

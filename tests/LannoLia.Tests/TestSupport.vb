@@ -24,7 +24,7 @@ Module TestSupport
     End Function
 
     ' LannoLia.exe run by mono in workDir with the given command line, as the README starts it;
-    ' True when it ended by itself within a minute
+    ' True when it ended by itself within a minute with exit code 0
     Function RunLannoLia(ByVal arguments As String, ByVal workDir As String) As Boolean
         Dim start As New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "LannoLia.exe") & """ " & arguments)
         start.UseShellExecute = False
@@ -34,7 +34,7 @@ Module TestSupport
         Using program As Process = Process.Start(start)
             Dim ended As Boolean = program.WaitForExit(60000)
             If Not ended Then program.Kill()
-            Return ended
+            Return ended AndAlso program.ExitCode = 0
         End Using
     End Function
 
