@@ -10,17 +10,11 @@ Imports System.Windows.Forms
 Public Class LannoLiaCommandTests
     Implements IDisposable
 
-    Private ReadOnly runDir As String = Path.Combine(Path.GetTempPath(), "LannoLiaCmd" & Guid.NewGuid.ToString("N"))
+    Private ReadOnly runDir As String = NewRunDir("LannoLiaCmd")
     Private ReadOnly shown As New List(Of String)
     Private ReadOnly culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
     Private form As LannoLia.Form1
     Private closer As Timer
-
-    Public Sub New()
-        For Each folder As String In {"In", "Out", "Log"}
-            Directory.CreateDirectory(Path.Combine(runDir, folder))
-        Next
-    End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         If form IsNot Nothing Then

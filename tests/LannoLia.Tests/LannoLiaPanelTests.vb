@@ -9,7 +9,7 @@ Imports System.Windows.Forms
 Public Class LannoLiaPanelTests
     Implements IDisposable
 
-    Private ReadOnly runDir As String = Path.Combine(Path.GetTempPath(), "LannoLiaPanel" & Guid.NewGuid.ToString("N"))
+    Private ReadOnly runDir As String = NewRunDir("LannoLiaPanel")
     Private ReadOnly shown As New List(Of String)
     Private form As LannoLia.Form1
     Private closer As Timer
@@ -17,9 +17,6 @@ Public Class LannoLiaPanelTests
     Private onDgfeForm As Action(Of LannoLia.DgfeForm)
 
     Public Sub New()
-        For Each folder As String In {"In", "Out", "Log"}
-            Directory.CreateDirectory(Path.Combine(runDir, folder))
-        Next
         File.Copy(ShippedSettingsFile(), Path.Combine(runDir, "settings.xml"))
         Environment.CurrentDirectory = runDir
         ' Questions are answered Yes, other boxes OK; DiagForm is closed once shown

@@ -10,15 +10,6 @@ Public Class LannoLiaStartTests
 
     Private Shared ReadOnly TestsDir As String = Environment.CurrentDirectory
 
-    ' A fresh run folder with In, Out and Log
-    Private Shared Function NewRunDir() As String
-        Dim dir As String = Path.Combine(Path.GetTempPath(), "LannoLiaStart" & Guid.NewGuid.ToString("N"))
-        For Each folder As String In {"In", "Out", "Log"}
-            Directory.CreateDirectory(Path.Combine(dir, folder))
-        Next
-        Return dir
-    End Function
-
     ' Form1 shown in runDir as Sub Main shows it; Load runs to its end
     Private Shared Function StartForm1(ByVal runDir As String) As LannoLia.Form1
         Environment.CurrentDirectory = runDir
@@ -43,7 +34,7 @@ Public Class LannoLiaStartTests
 
     <Fact>
     Public Sub StartsOnShippedSettingsAndWaitsForCommandFiles()
-        Dim runDir As String = NewRunDir()
+        Dim runDir As String = NewRunDir("LannoLiaStart")
         File.Copy(ShippedSettingsFile(), Path.Combine(runDir, "settings.xml"))
         Dim form As LannoLia.Form1 = StartForm1(runDir)
         Try
@@ -62,7 +53,7 @@ Public Class LannoLiaStartTests
 
     <Fact>
     Public Sub PrinterSectionSelectsItsSlotAndPort()
-        Dim runDir As String = NewRunDir()
+        Dim runDir As String = NewRunDir("LannoLiaStart")
         File.WriteAllText(Path.Combine(runDir, "settings.xml"),
             "<Settings><Operating Mode=""FreeRunning"" InputFileName=""*"" Extension=""Xml"" InputFilePath=""In"" programExitEnabled=""True"" />" &
             "<Printer1 Installed=""False"" CashId=""0"" Communication=""Serial"" Port=""COM3"" BaudRate=""57600"" />" &
@@ -86,7 +77,7 @@ Public Class LannoLiaStartTests
     ' also with its icon in a tray on the display
     <Fact>
     Public Sub SettingsPathOnTheCommandLineIsRead()
-        Dim runDir As String = NewRunDir()
+        Dim runDir As String = NewRunDir("LannoLiaStart")
         Dim settingsFile As String = Path.Combine(runDir, "Settings.xml")
         Dim xml As New StringBuilder("<?xml version=""1.0"" encoding=""utf-16""?><Settings>")
         xml.Append("<Operating Mode=""FreeRunning"" Language=""ITALIAN"" programExitEnabled=""True"" InputFilePath=""" & Path.Combine(runDir, "In") & """ InputFileName=""*"" Extension=""Xml"" Separator="";"" DeleteInputFile=""True"" FileCheckRequired=""False"" EnableFileCheck=""False"" />")
@@ -105,7 +96,7 @@ Public Class LannoLiaStartTests
             Try
                 For run As Integer = 1 To 4
                     File.WriteAllText(exitFile, "<applicationExit />")
-                    Assert.True(RunLannoLia("""" & settingsFile & """", NewRunDir()), "LannoLia did not take the settings path and end cleanly")
+                    Assert.True(RunLannoLia("""" & settingsFile & """", NewRunDir("LannoLiaStart")), "LannoLia did not take the settings path and end cleanly")
                     Assert.False(File.Exists(exitFile))
                 Next
             Finally

@@ -2,8 +2,8 @@ Imports System.Reflection
 Imports System.Windows.Forms
 
 ''' <summary>
-''' What the LannoLia tests share: the shipped settings.xml, Mono's message boxes and a LannoLia
-''' run as its own process.
+''' What the LannoLia tests share: a run folder, the shipped settings.xml, Mono's message boxes
+''' and a LannoLia run as its own process.
 ''' </summary>
 Module TestSupport
 
@@ -14,6 +14,15 @@ Module TestSupport
             dir = Path.GetDirectoryName(dir.TrimEnd(Path.DirectorySeparatorChar))
         Loop
         Return Path.Combine(dir, "003_LannoLia", "src", "settings.xml")
+    End Function
+
+    ' A fresh run folder with In, Out and Log, named from prefix
+    Function NewRunDir(ByVal prefix As String) As String
+        Dim dir As String = Path.Combine(Path.GetTempPath(), prefix & Guid.NewGuid.ToString("N"))
+        For Each folder As String In {"In", "Out", "Log"}
+            Directory.CreateDirectory(Path.Combine(dir, folder))
+        Next
+        Return dir
     End Function
 
     ' The text of a message box (Mono draws MsgBox as a MessageBoxForm holding it in
