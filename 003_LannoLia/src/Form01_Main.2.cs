@@ -24,6 +24,7 @@ namespace LannoLia
         {
             string parseString;
             string attributeName;
+            string textValue = null;
 
             // default QRC module width
             Parameter[2] = 2;
@@ -251,30 +252,33 @@ namespace LannoLia
                 else if ((Operators.CompareString(attributeName, "text", false) == 0) || (Operators.CompareString(attributeName, "code", false) == 0))
                 {
 
-                    // This test reads Parameter[4] as it stands when the text attribute is
-                    // reached. If the data-type attribute comes after the text in the element, the
-                    // value left in the array earlier decides, so binary text could be converted
-                    // or plain text left unconverted.
-                    if (Conversions.ToBoolean(Operators.AndObject(Global.convertToFromCodePage437, Operators.CompareObjectNotEqual(Parameter[4], 9, false))))
-                    {
-
-                        // Conversion applies only when the global code-page 437 option is on and
-                        // the data type is not 9.
-                        Parameter[9] = ConvertToCP437(InputFile.Value);
-
-                    }
-
-                    // I dati tipo binary vanno presi a caratteri cosi' come sono
-                    else
-                    {
-
-                        Parameter[9] = InputFile.Value;
-
-                    }
+                    // The text is kept here and converted after all attributes are read, so the
+                    // data-type attribute decides wherever it appears in the element.
+                    textValue = InputFile.Value;
 
                 }
 
             } // END WHILE Loop Reading attributes
+
+            if (textValue != null)
+            {
+                if (Conversions.ToBoolean(Operators.AndObject(Global.convertToFromCodePage437, Operators.CompareObjectNotEqual(Parameter[4], 9, false))))
+                {
+
+                    // Conversion applies only when the global code-page 437 option is on and
+                    // the data type is not 9.
+                    Parameter[9] = ConvertToCP437(textValue);
+
+                }
+
+                // I dati tipo binary vanno presi a caratteri cosi' come sono
+                else
+                {
+
+                    Parameter[9] = textValue;
+
+                }
+            }
 
 
         } // parseBarCodeQRCodeParams_Xml
