@@ -2837,6 +2837,7 @@ namespace LannoLia
 			parametersArray[2] = 2;
 			parametersArray[6] = "0"; // ReadFable e ReadRow per decodifica X
 			parametersArray[7] = "0";
+			string textValue = null;
 
 			while (inputFile.MoveToNextAttribute())
 			{
@@ -2917,18 +2918,22 @@ namespace LannoLia
 				}
 				else if (string.Compare(myKey, ("text").ToLower(), false) == 0 || string.Compare(myKey, ("code").ToLower(), false) == 0)
 				{
-					// Binary data (code 9) is sent without code page conversion so its bytes are
-					// not remapped. The attribute order matters: the hri or dataType attribute
-					// must come before text or code, because otherwise slot 4 still holds its
-					// earlier value.
-					if (Global.convertToFromCodePage437 & Conversions.ToInteger(parametersArray[4]) != 9)
-					{
-						parametersArray[9] = convertToCP437(inputFile.Value);
-					}
-					else
-					{
-						parametersArray[9] = inputFile.Value;
-					}
+					textValue = inputFile.Value;
+				}
+			}
+
+			// Binary data (code 9) is sent without code page conversion so its bytes are
+			// not remapped. The text is converted after all attributes are read, so the hri
+			// or dataType attribute decides wherever it stands in the element.
+			if (textValue != null)
+			{
+				if (Global.convertToFromCodePage437 & Conversions.ToInteger(parametersArray[4]) != 9)
+				{
+					parametersArray[9] = convertToCP437(textValue);
+				}
+				else
+				{
+					parametersArray[9] = textValue;
 				}
 			}
 
