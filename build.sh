@@ -14,11 +14,11 @@ bundle() { # name, folder of its Release output
   (cd "$2/bin/Release/net48" && mkbundle --simple -o "$OLDPWD/out/$1.exe" "$1.exe" $(ls *.dll 2>/dev/null) --deps -L . -L /usr/lib/mono/4.5 \
      --machine-config /etc/mono/4.5/machine.config --config /etc/mono/config >/dev/null)
 }
-bundle LannoLia 003_LannoLia/src
-bundle LannoLiaConfig 004_LannoLiaConfig/src
-bundle LannoLiaSpv 005_LannoLiaSpv/src
+bundle LannoLia LannoLia/src
+bundle LannoLiaConfig LannoLiaConfig/src
+bundle LannoLiaSpv LannoLiaSpv/src
 # LannoLia runs in out/ on the shipped settings.xml (kept once there), with its In, Out and Log folders.
-[ -f out/settings.xml ] || cp 003_LannoLia/src/settings.xml out/
+[ -f out/settings.xml ] || cp LannoLia/src/settings.xml out/
 mkdir -p out/In out/Out out/Log
 echo "programs: $(ls out/*.exe | tr '\n' ' ')"
 

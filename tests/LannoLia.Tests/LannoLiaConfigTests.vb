@@ -1,7 +1,7 @@
 Imports System.Threading
 Imports System.Windows.Forms
 
-' The settings tool (004) through its own Form0_Main: SAVE and reading Settings.xml back, the
+' The settings tool through its own Form0_Main: SAVE and reading Settings.xml back, the
 ' printer slots and the Communication Test. Each form runs on an STA thread; a timer on that thread
 ' records every message box the form shows and answers it.
 <Collection("ProgramData")>

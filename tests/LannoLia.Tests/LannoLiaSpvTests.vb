@@ -1,7 +1,7 @@
 Imports System.Diagnostics
 Imports System.Reflection
 
-' The watchdog (005) through its own Form1: process check, start/restart and its log.
+' The watchdog through its own Form1: process check, start/restart and its log.
 Public Class LannoLiaSpvTests
     Implements IDisposable
 

@@ -7,13 +7,13 @@ Imports System.Windows.Forms
 ''' </summary>
 Module TestSupport
 
-    ' 003_LannoLia/src/settings.xml, found upwards from the test assembly
+    ' LannoLia/src/settings.xml, found upwards from the test assembly
     Function ShippedSettingsFile() As String
         Dim dir As String = AppDomain.CurrentDomain.BaseDirectory
-        Do Until Directory.Exists(Path.Combine(dir, "003_LannoLia"))
+        Do Until Directory.Exists(Path.Combine(dir, "LannoLia"))
             dir = Path.GetDirectoryName(dir.TrimEnd(Path.DirectorySeparatorChar))
         Loop
-        Return Path.Combine(dir, "003_LannoLia", "src", "settings.xml")
+        Return Path.Combine(dir, "LannoLia", "src", "settings.xml")
     End Function
 
     ' A fresh run folder with In, Out and Log, named from prefix
