@@ -1,4 +1,4 @@
-// The rest of the fiscal-printer control's stand-in: the values no operation of the stand-in
+// The fiscal-printer control's stand-in: the values no operation of the stand-in
 // sets answer their type's empty value.
 using System;
 namespace MelreRa
