@@ -452,7 +452,7 @@ LeaveProgram:
                             '
                             '********* Clearing Old Fiscal Printer Command Parameters *************************************************
                             '
-                            For counter = 0 To 10
+                            For counter = 0 To 19
                                 Name = "Arg" + counter.ToString
                                 Arg(counter) = ""
                             Next
@@ -462,9 +462,7 @@ LeaveProgram:
                                         OcxMethod = InputFile.Value
                                     Case Else
                                         ' Attributes named Arg0 to Arg19 fill the matching slot,
-                                        ' and other names are ignored. Slots 11 to 19 are not
-                                        ' cleared above, so they keep values from an earlier
-                                        ' directIO unless given again.
+                                        ' and other names are ignored.
                                         For counter = 0 To 19
                                             Name = "Arg" + counter.ToString
                                             If InputFile.Name = Name Then
@@ -686,6 +684,8 @@ ErrorManagementbutRead:
 LeaveProgram:
         ConfirmedApplicationExit = True
         Application.Exit()
+        If Result.ReceiptResult = 0 Then Result.ReceiptResult = 101
+        PrinterFiscalDocument_Xml = Result
         Exit Function
     End Function
 
