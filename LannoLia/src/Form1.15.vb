@@ -369,6 +369,9 @@ ErrorManagement:
         Err.Clear()
         Resume MyExitLine
 MyExitLine:
+        On Error Resume Next
+        If Not FileIn Is Nothing Then FileIn.Close()
+        If Not MyStreamWriter Is Nothing Then MyStreamWriter.Close()
         ConfirmedApplicationExit = True
         Application.Exit()
         Exit Sub
@@ -382,6 +385,7 @@ MyExitLine:
         On Error GoTo ErrorManagement
         Dim FileOutTxt As String
         Dim MyStreamWriter As StreamWriter
+        Dim FileOut As StreamReader
         Dim OnlyOutFile As Boolean
         Dim MaxBytesInLogFile As Long
 
@@ -407,7 +411,7 @@ MyExitLine:
         End If
         'Record the new Log file data
         If Dir(InputFileInfo.FilePathAndName, FileAttribute.Normal) <> "" Then
-            Dim FileOut As StreamReader = File.OpenText(InputFileInfo.FilePathAndName)
+            FileOut = File.OpenText(InputFileInfo.FilePathAndName)
             ' The full path is logged here, where the output and closure logs use only FileName.
             FileOutTxt = "FileName=" & InputFileInfo.FilePathAndName & InputFileSeparator
             FileOutTxt = FileOutTxt & "Time=" & Now
@@ -430,6 +434,9 @@ ErrorManagement:
         Err.Clear()
         Resume MyExitLine
 MyExitLine:
+        On Error Resume Next
+        If Not FileOut Is Nothing Then FileOut.Close()
+        If Not MyStreamWriter Is Nothing Then MyStreamWriter.Close()
         ConfirmedApplicationExit = True
         Application.Exit()
         Exit Sub
@@ -445,6 +452,7 @@ MyExitLine:
         Dim LogFileName As String
         Dim InputFileTxt As String
         Dim MyStreamWriter As StreamWriter
+        Dim FileIn As StreamReader
         Dim StrLog As String
         Dim MaxBytesInLogFile As Long
         Dim i As Integer
@@ -549,7 +557,7 @@ MyExitLine:
         MyStreamWriter.WriteLine(" - - - - - - - - - - - - - - - - - - - - - - - - - - - - - - ")
         'Record the new Log file data
         If Dir(InputFileInfo.FilePathAndName, FileAttribute.Normal) <> "" Then
-            Dim FileIn As StreamReader = File.OpenText(InputFileInfo.FilePathAndName)
+            FileIn = File.OpenText(InputFileInfo.FilePathAndName)
             InputFileTxt = FileIn.ReadToEnd
             MyStreamWriter.WriteLine(InputFileTxt)
             FileIn.Close()
@@ -563,6 +571,9 @@ ErrorManagement:
         Err.Clear()
         Resume MyExitLine
 MyExitLine:
+        On Error Resume Next
+        If Not FileIn Is Nothing Then FileIn.Close()
+        If Not MyStreamWriter Is Nothing Then MyStreamWriter.Close()
         ConfirmedApplicationExit = True
         Application.Exit()
         Exit Sub
