@@ -674,7 +674,7 @@ ERROR_ExitButton_Click_NoResume:
 					Case "6"c
 						[Global].DgfeDiag = Messages.DGFE_MISSING([Global].Language)
 					Case Else
-						[Global].PrinterDiag = Messages.NOT_RECOGNIZED([Global].Language) 'variabile non corretta
+						[Global].DgfeDiag = Messages.NOT_RECOGNIZED([Global].Language) 'variabile non corretta
 				End Select
 
 				Select Case [Global].LastState(2) ''iFlagOpen 
@@ -683,7 +683,7 @@ ERROR_ExitButton_Click_NoResume:
 					Case "1"c ''close
 						[Global].DrawerDiag = Messages.DRAWER_CLOSE([Global].Language)
 					Case Else
-						[Global].PrinterDiag = Messages.NOT_RECOGNIZED([Global].Language) 'variabile non corretta
+						[Global].DrawerDiag = Messages.NOT_RECOGNIZED([Global].Language) 'variabile non corretta
 				End Select
 
 				Select Case [Global].LastState(3)
