@@ -636,6 +636,7 @@ EFTPOSQpayMC_Error:
             Err.Clear()
             Resume Next
         End If
+        s.Close()
         MsgBox("Error " & 1100 & "," & Str(Err.Number) & " " & Err.Description, MsgBoxStyle.Critical + MsgBoxStyle.MsgBoxSetForeground)
         Err.Clear()
         ConfirmedApplicationExit = True
