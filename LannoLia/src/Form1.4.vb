@@ -42,6 +42,7 @@ Partial Public Class Form1
 
         Dim FileName As String
         Dim Files() As String
+        Dim CommandProcessed As Boolean
 
 Loop_Point:
 
@@ -158,6 +159,7 @@ End_Point:
 
                 'Recupera informazioni dal InputFileCommand
                 Call MngInputFile(Command)
+                CommandProcessed = True
 
                 Select Case Command.CommandKind
 
@@ -207,7 +209,7 @@ End_Point:
                     ' again at the next start. No output file or log is written for it.
                     Case "applicationExit"
 
-                        If CheckEnabled Then
+                        If CheckEnabled And Command.CheckPathAndName <> "" Then
                             Kill(Command.CheckPathAndName)
                         End If
                         Kill(Command.FilePathAndName)
@@ -315,7 +317,8 @@ End_Point:
 Error_Point:
 
         ' Errors 55 (file already open) and 57 (device I/O error) usually mean the producer is
-        ' still writing the file, so they are retried rather than reported.
+        ' still writing the file, so they are retried rather than reported. A 57 after the command
+        ' has run is not retried, so the file is not run twice.
         Dim objException As Exception = Err.GetException()
         Select Case Err.Number
             Case 55
@@ -353,7 +356,7 @@ Error_Point:
                 'Calcoliamo il tempo trascorso (in secondi)
                 Dim elapsedTime As Double = Microsoft.VisualBasic.DateAndTime.Timer - startTime
 
-                If elapsedTime < FILE_TIMEOUT Then
+                If elapsedTime < FILE_TIMEOUT And Not CommandProcessed Then
                     'Pulizia dell'errore
                     Err.Clear()
                     'Riparte con l'istruzione in errore
@@ -971,6 +974,7 @@ Close_Application:
 Error_Point:
 
         Dim objException As Exception = Err.GetException()
+        OperationResult.ReceiptResult = 101
         MsgBox("Error " & Str(ERROR_FiscalReceiptManagement) & "," & Str(Err.Number) & " " & Err.Description, MsgBoxStyle.Critical + MsgBoxStyle.MsgBoxSetForeground)
         Err.Clear()
         Resume Close_Application
@@ -979,6 +983,7 @@ Close_Application:
 
         ConfirmedApplicationExit = True
         Application.Exit()
+        Return OperationResult
 
     End Function
 
@@ -1005,8 +1010,8 @@ Close_Application:
         Dim recTot As Short = 0
         Dim index As Short = 0
 
-        ' amount and index hold the values of the last printRecTotal read, whatever its Type. row
-        ' counts only totals with Type 2.
+        ' amount holds the Amount of the last printRecTotal with Type 2; index holds the value of
+        ' the last printRecTotal read, whatever its Type. row counts only totals with Type 2.
         While InputFile.Read()
 
             Application.DoEvents()
@@ -1018,6 +1023,9 @@ Close_Application:
 
                         If InputFile.AttributeCount > 0 Then
 
+                            Dim recAmount As Double = 0
+                            recTot = 0
+
                             While InputFile.MoveToNextAttribute()
 
                                 Select Case InputFile.Name
@@ -1027,7 +1035,7 @@ Close_Application:
                                         ' CDbl parses using the current culture's decimal
                                         ' separator. A non-numeric value jumps to Error_Point and
                                         ' closes the application.
-                                        amount = CDbl(InputFile.Value)
+                                        recAmount = CDbl(InputFile.Value)
 
                                     Case "Type"
 
@@ -1043,6 +1051,10 @@ Close_Application:
                                 End Select
 
                             End While
+
+                            If recTot = 2 Then
+                                amount = recAmount
+                            End If
 
                         End If
 
@@ -1072,6 +1084,7 @@ Close_Application:
 Error_Point:
 
         Dim objException As Exception = Err.GetException()
+        result.ReceiptResult = 113
         MsgBox("Error " & Str(ERROR_FiscalReceiptManagement_Xml) & "," & Str(Err.Number) & " " & Err.Description, MsgBoxStyle.Critical + MsgBoxStyle.MsgBoxSetForeground)
         Err.Clear()
         Resume Close_Application
