@@ -60,11 +60,11 @@ Partial Public Class Form1
                 Case "printRecTotal".ToLower
                     ' Totale (pagamenti)
 
-                    pay_amount = CDbl(fileLine(3))
                     ' A non-numeric field, or a line with too few fields, raises an error and
                     ' closes the application.
                     pay_type = CShort(fileLine(4))  ' 1: contanti, 2: elettronico
                     If pay_type = 2 Then
+                        pay_amount = CDbl(fileLine(3))
                         num_of_grant_payment = num_of_grant_payment + 1
                     End If
 
@@ -81,8 +81,7 @@ Partial Public Class Form1
             Case 1 ' solo pagamento con carta
                 ' Only a single card row reaches the terminal. The amount is sent in cents, so
                 ' 12.50 becomes 1250, and CLng rounds to the nearest whole value, so 12.499999
-                ' also gives 1250. The amount comes from the last printRecTotal row, whatever that
-                ' row's type.
+                ' also gives 1250. The amount comes from the card printRecTotal row.
                 result.PaymentResult = EFTPOSQpayMC(EftPos.IpPort, EftPos.IpAddress, _
                                         CLng(pay_amount * 100), _
                                         Printer(Printer_idx).CashId)
@@ -98,6 +97,7 @@ ERROR_EftPosPaymentResult_Txt:
         ' Any runtime error in this routine shows its code and closes the whole application, not
         ' just this command.
         Err.GetException()
+        result.ReceiptResult = 113
         MsgBox("Error " & Str(ERROR_EftPosPaymentResult_Txt) & "," & Str(Err.Number) & " " & Err.Description, MsgBoxStyle.Critical Or MsgBoxStyle.MsgBoxSetForeground)
         Err.Clear()
         ' Resume leaves error-handling mode before the exit steps run.
@@ -135,8 +135,7 @@ ERROR_EXIT:
             If InputFile.NodeType = System.Xml.XmlNodeType.Element Then
                 Select Case InputFile.Name
                     ' Text and tipoRec keep the previous element's values when an attribute is
-                    ' missing. If Text was never set, the length test below raises an error and
-                    ' closes the application.
+                    ' missing. If Text was never set, the length test below treats it as empty.
                     Case "printRecMessage"
                         If InputFile.AttributeCount > 0 Then
                             ' attributi elemento
@@ -149,9 +148,9 @@ ERROR_EXIT:
                                         ' filtro caratteri non stampabili
                                         resProperties(4) = TextFilter(InputFile.Value)
                                         Text = resProperties(4)
-                                    Case "Type" : resProperties(1) = InputFile.Value : tipoRec = resProperties(1)
-                                    Case "Index" : resProperties(2) = InputFile.Value
-                                    Case "Font" : resProperties(3) = InputFile.Value
+                                    Case "Type", "type" : resProperties(1) = InputFile.Value : tipoRec = resProperties(1)
+                                    Case "Index", "index" : resProperties(2) = InputFile.Value
+                                    Case "Font", "font" : resProperties(3) = InputFile.Value
                                 End Select
                             Loop
 
@@ -168,7 +167,7 @@ ERROR_EXIT:
                             End If
 
                             ' stampa intestazione solo per titolo riferimento fisso
-                            If Text.Length >= 15 And tipoRec = "4" Then ' 15: size titolo fisso
+                            If Len(Text) >= 15 And tipoRec = "4" Then ' 15: size titolo fisso
                                 ' The length test keeps Substring in range, and the match is a
                                 ' case-sensitive prefix of exactly 15 characters.
                                 If Text.Substring(0, 15) = "PRATICA DI RESO" Then
