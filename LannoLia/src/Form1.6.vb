@@ -21,7 +21,7 @@ Partial Public Class Form1
         Dim CorFrmRowsNumber As Integer
 
         ' The parameter array is shared by every element in the file and is not cleared between
-        ' elements. Only directIO blanks it, and only slots 0 to 10. Any attribute an element
+        ' elements. Only directIO blanks it, and only slots 0 to 11. Any attribute an element
         ' omits keeps whatever an earlier element left in that slot. For example, a
         ' printRecMessage with no Text can send an earlier item's Dep value as its text in slot 4.
         OcxMethodParameters(0) = "" : OcxMethodParameters(1) = "" : OcxMethodParameters(2) = ""
@@ -490,10 +490,10 @@ Partial Public Class Form1
 
                     Case "directIO"
                         If InputFile.AttributeCount > 0 Then
-                            ' Only slots 0 to 10 are blanked, so Arg11 and the higher slots keep
+                            ' Only slots 0 to 11 are blanked, so the higher slots keep
                             ' earlier values. The form's Name property is used as a scratch string
                             ' and stays set to the last Arg name tried.
-                            For i = 0 To 10 'ex MAX_OCX_PARAMETER_INDEX
+                            For i = 0 To 11 'ex MAX_OCX_PARAMETER_INDEX + 1
                                 Me.Name = "Arg" & CStr(i)
                                 OcxMethodParameters(i) = ""
                             Next
