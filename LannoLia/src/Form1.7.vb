@@ -44,7 +44,7 @@ Partial Public Class Form1
                 Case "beginFiscalReceipt".ToLower
                     nPrn = arr(1)
                     arg(0) = nPrn
-                    DirectOcxCommand(k, "opApriScontrinoFiscale", arg)                  'apertura scontrino 
+                    opRet = DirectOcxCommand(k, "opApriScontrinoFiscale", arg)                  'apertura scontrino 
                     RigheEft = True
                 Case "printRecItem".ToLower
                     nPrn = CInt(arr(1))
