@@ -169,7 +169,9 @@ Terminate:
                                 ocxResult = DirectOcxCommand(position, "opIniSNoFisc", OcxParData)
                                 isBegined = True
                             End If
-                            ocxResult = DirectOcxCommand(position, "opDatiSNoFisc", OcxParData)
+                            If ocxResult = 0 Then
+                                ocxResult = DirectOcxCommand(position, "opDatiSNoFisc", OcxParData)
+                            End If
                         End If
 
                     Case "endNonFiscal"
@@ -182,7 +184,7 @@ Terminate:
                                 End Select
                             End While
                             ocxResult = DirectOcxCommand(position, "opEndSNoFisc", OcxParData)
-                            isBegined = True
+                            isBegined = False
                         End If
 
                     Case "printDuplicateReceipt"
