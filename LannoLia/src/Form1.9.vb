@@ -69,10 +69,13 @@ Partial Public Class Form1
 						Ope = DirectOcxCommand(PrinterId, "opIniSNoFisc", ArgLine)
 						IsNonFiscalStarted = True
 					End If
-					Ope = DirectOcxCommand(PrinterId, "opDatiSNoFisc", ArgLine)
+					If Ope = enumEPS_OP_RETVALUE.EPS_OP_SUCCESS Then
+						Ope = DirectOcxCommand(PrinterId, "opDatiSNoFisc", ArgLine)
+					End If
 				Case "endNonFiscal".ToLower
 					ArgLine(0) = temp(1)
 					Ope = DirectOcxCommand(PrinterId, "opEndSNoFisc", ArgLine)
+					IsNonFiscalStarted = False
 				Case "printDuplicateReceipt".ToLower
 					ArgLine(0) = temp(1)
 					Ope = DirectOcxCommand(PrinterId, "opRistampaScontr", ArgLine)
@@ -417,7 +420,7 @@ EXIT_PrinterCommandManagement:
 								Name = "Arg" & DataType.ToString
 								ArgLine(DataType) = ""
 								DataType = DataType + 1
-							Loop Until DataType > 10
+							Loop Until DataType > 19
 							While InputFile.MoveToNextAttribute
 								Select Case InputFile.Name
 									Case "OcxMethod"
@@ -466,6 +469,7 @@ EXIT_PrinterCommandManagement:
 					Case "queryEjContent"
 						If InputFile.AttributeCount > 0 Then
 							DgfeForm = New SavingDgfeForm
+							FileName = ""
 							While InputFile.MoveToNextAttribute
 								Select Case InputFile.Name
 									Case "Ope"
