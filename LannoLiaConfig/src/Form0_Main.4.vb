@@ -298,7 +298,7 @@ EXIT_ALL:
 
         ' 19/04/2017 - for Audit Log files
         ClosureLogFileManagementCheckBox.Checked = True
-        lblClosureLogFileName.Visible = False
+        lblClosureLogFileName.Visible = True
 
         ClosureLogFileName.Visible = True
         ClosureLogFileName.Text = "RepZLog"
@@ -557,7 +557,10 @@ EXIT_ALL:
         savePrinterSettingsFromForm(Me.NumericUpDownPrinterNum.Value)
 
         'overwrite file
-        writeXmlSettingFile()
+        If Not writeXmlSettingFile() Then
+            settingsFileSaved = False
+            Exit Sub
+        End If
 
         'suggest MelreRaControl Trace Printout activation
         If MelreRaTraceLogOn = False Then
