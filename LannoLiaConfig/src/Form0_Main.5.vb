@@ -697,14 +697,14 @@ Partial Public Class Form0_Main
             MsgBox("File Settings.xml saved in the following folder:" & vbCrLf & vbCrLf & settingFile, MsgBoxStyle.Information + MsgBoxStyle.SystemModal + MsgBoxStyle.MsgBoxSetForeground)
         End If
 
-' Both the normal path and error number 5 in ErrorHandler arrive here, so the function returns
-' True in both cases.
+' Only the normal path arrives here, so the function returns True only after a complete save.
 SaveDone:
         Return True
 
 
 ErrorHandler:
         Dim ex As Exception = Err.GetException()
+        If writer IsNot Nothing Then writer.Close()
 
         ' Error number 5 is reported to the user as a permission problem. The save ends without
         ' the success message.
@@ -717,7 +717,7 @@ ErrorHandler:
             End If
             MsgBox(Msg, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal + MsgBoxStyle.MsgBoxSetForeground)
             Err.Clear()
-            Resume SaveDone
+            Return False
         Else
             ' Any other error shows the error box with ERROR_Write_XmlSettingFile and then shuts
             ' down the whole application.
