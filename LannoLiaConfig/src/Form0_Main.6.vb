@@ -497,6 +497,7 @@ readLannoLiaXMLSettingFileError:
                 ' reported and then ends the application.
                 showRunTimeErrorMsgBox(ERROR_Read_XmlSettingFile, Err.Number, Err.Description)
                 Err.Clear()
+                If reader IsNot Nothing Then reader.Close()
                 ' Resume clears the error state before jumping to the exit code.
                 Resume readLannoLiaXMLSettingFileExit
         End Select
