@@ -193,6 +193,9 @@ Partial Public Class Form0_Main
 
 ERROR_Read_MelreRaConfig_Xml:
 
+        If textReader IsNot Nothing Then
+            textReader.Close()
+        End If
         Select Case Err.Number
             ' Error 53 is the Visual Basic "file not found" code. The driver file is optional, so
             ' this exits quietly.
