@@ -278,7 +278,7 @@ Partial Public Class Form0_Main
     Private Const ERROR_epsonFormat_CheckedChanged As Integer = 1039
     Private Const ERROR_ditronFormat_CheckedChanged As Integer = 1040
     Private Const ERROR_ShowPrinterInstalledMsgBox As Integer = 1041
-    Private Const ERROR_ShowOnePrinterAlreadyInstalledMsgBox As Integer = 1041
+    Private Const ERROR_ShowOnePrinterAlreadyInstalledMsgBox As Integer = 1061
     Private Const ERROR_ShowNoSetUpMessage As Integer = 1042
     Private Const ERROR_SetPrn_Communication As Integer = 1043
     Private Const ERROR_PrinterUSBRadioButton_CheckedChanged As Integer = 1047
