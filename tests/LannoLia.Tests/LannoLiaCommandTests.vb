@@ -130,13 +130,16 @@ Public Class LannoLiaCommandTests
         Assert.Contains("Printer= 2|", Send("Void.Txt", "printerFiscalReceipt", "beginFiscalReceipt|1", "printRecItem|1|CAFFE|1|1,10|1|1", "printRecVoid|1"))
     End Sub
 
+    ' A printNormal after endNonFiscal opens the next document itself
     <Fact>
     Public Sub NonFiscalDocumentIsPrinted()
         Start(Settings())
         Dim report As String = Send("Courtesy.Xml", "<printerNonFiscal><beginNonFiscal Ope=""1"" />",
-            "<printNormal Ope=""1"" Font=""1"" Text=""RIGA DI CORTESIA"" /><endNonFiscal Ope=""1"" /></printerNonFiscal>")
+            "<printNormal Ope=""1"" Font=""1"" Text=""RIGA DI CORTESIA"" /><endNonFiscal Ope=""1"" />",
+            "<printNormal Ope=""1"" Font=""1"" Text=""SECONDA RIGA"" /><endNonFiscal Ope=""1"" /></printerNonFiscal>")
         Assert.Contains("<NotFiscalReceiptReport Printer=""1"" CashDesk=""1"" Result=""Ok""", report)
         Assert.Contains("DOCUMENTO NON FISCALE" & vbLf & "RIGA DI CORTESIA" & vbLf & "NON FISCALE N.", PaperRoll())
+        Assert.Contains("DOCUMENTO NON FISCALE" & vbLf & "SECONDA RIGA" & vbLf & "NON FISCALE N. 2", PaperRoll())
     End Sub
 
     ' Each report writes the counters of its own kind, also in the closure log
@@ -285,7 +288,8 @@ Public Class LannoLiaCommandTests
         Return listener
     End Function
 
-    ' One card total goes to the terminal: paid, refused or unanswered within EFTPOS TimeOut
+    ' The card total, and not the cash one after it, goes to the terminal: paid, refused or
+    ' unanswered within EFTPOS TimeOut
     <Theory>
     <InlineData("TRUE", "Result=Ok;Time=")>
     <InlineData("FALSE", "Error Code: 0; 202;")>
@@ -301,7 +305,8 @@ Public Class LannoLiaCommandTests
             Start(Settings("Extension=""Xml""", "Extension=""Txt""",
                            "<EFTPOS Installed=""False"" Model="""" Port="""" Address="""" TimeOut=""30""",
                            "<EFTPOS Installed=""True"" Model=""QPayMC"" Port=""" & CType(listener.LocalEndpoint, IPEndPoint).Port & """ Address=""127.0.0.1"" TimeOut=""2"""))
-            Dim report As String = Send("Card.Txt", "printerFiscalReceipt", "beginFiscalReceipt;1", "printRecItem;1;PANE;2;1,50;1;1", "printRecTotal;1;CARTA;3,00;2;1;1")
+            Dim report As String = Send("Card.Txt", "printerFiscalReceipt", "beginFiscalReceipt;1", "printRecItem;1;PANE;2;1,50;1;1",
+                                        "printRecItem;1;LATTE;1;1,00;2;1", "printRecTotal;1;CARTA;3,00;2;1;1", "printRecTotal;1;CONTANTI;1,00;0;1;1")
             Assert.Contains(expected, report)
             Assert.Equal(outcome <> "", PaperRoll().Contains("CARTA 300"))
             Assert.Equal(outcome = "TRUE", PaperRoll().Contains("TOTALE EURO"))

@@ -180,7 +180,7 @@ Public Class LannoLiaConfigTests
     End Sub
 
     ' Each SAVE check: the bad input ("IN" stands for the input folder), the message it gives, and
-    ' no Settings.xml written.
+    ' no Settings.xml written; Exit then asks to save.
     <Theory>
     <InlineData("InputFilePath=", "Input folder non specified!", "Yes")>
     <InlineData("OutputFilePath=", "Output file enabled but no folder specified!", "Yes")>
@@ -215,8 +215,10 @@ Public Class LannoLiaConfigTests
                      Next
                      answer = CType([Enum].Parse(GetType(DialogResult), reply), DialogResult)
                      Click(f, "saveButton")
+                     Click(f, "ExitButton")
                  End Sub)
         Assert.Contains(shown, Function(m) m.Contains(message))
+        Assert.Contains("Save settings ???", shown)
         Assert.False(File.Exists(settingsFile))
     End Sub
 End Class

@@ -74,20 +74,21 @@ Public Class LannoLiaStartTests
 
     ' LannoLia.exe "path/Settings.xml", started elsewhere, on a Settings.xml in LannoLiaConfig's
     ' form (UTF-16, root Settings); its input folder holds applicationExit, so it ends by itself,
-    ' also with its icon in a tray on the display
+    ' also with its icon in a tray on the display, and every other run with checking on but no
+    ' check file required
     <Fact>
     Public Sub SettingsPathOnTheCommandLineIsRead()
         Dim runDir As String = NewRunDir("LannoLiaStart")
         Dim settingsFile As String = Path.Combine(runDir, "Settings.xml")
         Dim xml As New StringBuilder("<?xml version=""1.0"" encoding=""utf-16""?><Settings>")
-        xml.Append("<Operating Mode=""FreeRunning"" Language=""ITALIAN"" programExitEnabled=""True"" InputFilePath=""" & Path.Combine(runDir, "In") & """ InputFileName=""*"" Extension=""Xml"" Separator="";"" DeleteInputFile=""True"" FileCheckRequired=""False"" EnableFileCheck=""False"" />")
+        xml.Append("<Operating Mode=""FreeRunning"" Language=""ITALIAN"" programExitEnabled=""True"" InputFilePath=""" & Path.Combine(runDir, "In") & """ InputFileName=""*"" Extension=""Xml"" Separator="";"" DeleteInputFile=""True"" FileCheckRequired=""False"" EnableFileCheck=""{0}"" />")
         xml.Append("<Display MsgBox=""Enabled"" PaperNearToEnd=""Enabled"" /><ErrorManagement AutoAllVoid=""Disabled"" />")
         xml.Append("<OutputFile OutputFile=""Enabled"" OutputFilePath=""" & Path.Combine(runDir, "Out") & """ />")
         xml.Append("<LogFiles InputLogFile=""Disabled"" OutputLogFile=""Disabled"" ClosureLogFile=""Disabled"" LogFileSize=""4096"" />")
         For i As Integer = 1 To 10
             xml.Append("<Printer" & i & " Installed=""" & (i = 1).ToString & """ CashId=""0"" JavaPOSMode=""False"" Communication=""Serial"" Port=""COM" & i & """ Address="""" BaudRate=""57600"" PrinterSerialNumber="""" />")
         Next
-        File.WriteAllText(settingsFile, xml.Append("</Settings>").ToString, Encoding.Unicode)
+        xml.Append("</Settings>")
         Dim exitFile As String = Path.Combine(runDir, "In", "exit.Xml")
 
         ' Mono finalizes in no fixed order at exit, so a tray icon left undisposed fails some runs only
@@ -95,6 +96,7 @@ Public Class LannoLiaStartTests
             Threading.Thread.Sleep(1000)
             Try
                 For run As Integer = 1 To 4
+                    File.WriteAllText(settingsFile, String.Format(xml.ToString, run Mod 2 = 0), Encoding.Unicode)
                     File.WriteAllText(exitFile, "<applicationExit />")
                     Assert.True(RunLannoLia("""" & settingsFile & """", NewRunDir("LannoLiaStart")), "LannoLia did not take the settings path and end cleanly")
                     Assert.False(File.Exists(exitFile))
