@@ -697,8 +697,6 @@ Partial Public Class Form0_Main
             MsgBox("File Settings.xml saved in the following folder:" & vbCrLf & vbCrLf & settingFile, MsgBoxStyle.Information + MsgBoxStyle.SystemModal + MsgBoxStyle.MsgBoxSetForeground)
         End If
 
-' Only the normal path arrives here, so the function returns True only after a complete save.
-SaveDone:
         Return True
 
 
