@@ -412,9 +412,16 @@ L1:
                 End If
         End Select
 
+        If OcxPropertyCounter > 0 Then
+            For I = 0 To OcxPropertyCounter - 1
+                OutputFile.WriteAttributeString(OcxProperty(I).Name, CStr(OcxProperty(I).Value))
+            Next
+        End If
+
         ' Only one outcome is written, checked in this order: payment failure, then receipt
-        ' failure, then status warning. GlobalErrorInfoXml adds attributes, so it must run while
-        ' the root start tag is still open, before the EFT_POS_RESULT child is started.
+        ' failure, then status warning. GlobalErrorInfoXml and the OCX properties above add
+        ' attributes, so they must run while the root start tag is still open, before the
+        ' EFT_POS_RESULT child is started.
         If ProcessResult.PaymentResult <> OPOS_SUCCESS Then
             OutputFile.WriteAttributeString("Result", "Ko")
             GlobalErrorInfoXml(OutputFile, ProcessResult)
@@ -428,12 +435,6 @@ L1:
         ElseIf ProcessResult.StatusResult <> OPOS_SUCCESS Then
             OutputFile.WriteAttributeString("Result", "Warning")
             GlobalErrorInfoXml(OutputFile, ProcessResult)
-        End If
-
-        If OcxPropertyCounter > 0 Then
-            For I = 0 To OcxPropertyCounter - 1
-                OutputFile.WriteAttributeString(OcxProperty(I).Name, CStr(OcxProperty(I).Value))
-            Next
         End If
 
         ' Slip lines are added both when PaymentResult is 202 and when the terminal receipt was
