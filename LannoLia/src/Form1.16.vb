@@ -202,13 +202,16 @@ ExitApp_GraphicCouponActivation:
                         For i = 1 To NumCodeBlock
                             fs.Read(Buffer, 0, ERROR_CreateOutputFile_Xml)
                             CodeBloc = ByteArrayToString(Buffer, ERROR_CreateOutputFile_Xml)
-                            ' Each OutputStr result overwrites RetValue, so the retry check below
-                            ' sees only the final call.
+                            ' A failed block ends the pass, so the retry check below sees its
+                            ' result and the rest of the file is not sent.
                             RetValue = PrinterCmd.OutputStr(CodeBloc)
+                            If RetValue <> 0 Then Exit For
                         Next
-                        fs.Read(Buffer, 0, ByteLeft)
-                        CodeBloc = ByteArrayToString(Buffer, ByteLeft)
-                        RetValue = PrinterCmd.OutputStr(CodeBloc)
+                        If i > NumCodeBlock Then
+                            fs.Read(Buffer, 0, ByteLeft)
+                            CodeBloc = ByteArrayToString(Buffer, ByteLeft)
+                            RetValue = PrinterCmd.OutputStr(CodeBloc)
+                        End If
                         fs.Close()
                 End Select
                 If RetValue <> 0 Then
