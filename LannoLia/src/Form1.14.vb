@@ -398,7 +398,7 @@ L1:
                 End If
 
             Case Else
-                OutputFile.WriteStartElement("Not Managed")
+                OutputFile.WriteStartElement("NotManaged")
                 If NumPrinter < 1 Then
                     OutputFile.WriteAttributeString("Printer", "?")
                     OutputFile.WriteAttributeString("CashDesk", "?")

@@ -197,7 +197,8 @@ Public Class LannoLiaCommandTests
     <Fact>
     Public Sub UnhandledCommandsAndMissingPrintersAreRefused()
         Start(Settings())
-        Assert.Contains("Error Code: 113;", Send("Preset.Xml", "<printerPresetting><Printer Num=""1"" /></printerPresetting>"))
+        Dim preset As String = Send("Preset.Xml", "<printerPresetting><Printer Num=""1"" /></printerPresetting>")
+        Assert.Contains("Error Code: 113;", Xml.Linq.XDocument.Parse(preset).Root.Attribute("Description").Value)
         Assert.Contains("Error Code: 113;", Send("Data.Xml", "<printerDataRequest />"))
         Dim report As String = Send("Third.Xml", "<printerFiscalReceipt><Printer Num=""3"" /><beginFiscalReceipt Ope=""1"" /></printerFiscalReceipt>")
         Assert.Contains("Printer=""3"" CashDesk=""0"" Result=""Ko""", report)
