@@ -493,6 +493,8 @@ FiscalReportManagement_Xml_Error:
 FiscalReportManagement_Xml_Exit:
         ConfirmedApplicationExit = True
         Application.Exit()
+        If FiscalReportManagementResult.ReceiptResult = 0 Then FiscalReportManagementResult.ReceiptResult = 101
+        FiscalReportManagement_Xml = FiscalReportManagementResult
         Exit Function
 
     End Function

@@ -583,7 +583,8 @@ Partial Public Class Form1
         ' Normal completion returns here; only the error path below shuts the application down.
         Exit Sub
 ' Any runtime error, such as CInt on a non-numeric Ope or a failed property conversion, shows a
-' message box and then exits the application. result keeps only the values set so far.
+' message box and then exits the application. result keeps the values set so far, and a
+' ReceiptResult still 0 becomes 101.
 ERROR_FiscalReceiptManagement_Xml:
         MsgBox("Error " & Str(ERROR_FiscalReceiptManagement_Xml) & "," & Str(Err.Number) & " " & Err.Description, MsgBoxStyle.Critical Or MsgBoxStyle.MsgBoxSetForeground)
         Err.Clear()
@@ -593,6 +594,7 @@ EXIT_FiscalReceiptManagement_Xml:
         ' Application.Exit closes the message loops but does not end the process at once, so this
         ' Sub still returns to its caller.
         Application.Exit()
+        If result.ReceiptResult = 0 Then result.ReceiptResult = 101
     End Sub
 #End Region
 

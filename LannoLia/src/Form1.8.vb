@@ -444,6 +444,7 @@ Terminate:
         ' NonFiscalManagement.
         ConfirmedApplicationExit = True
         Application.Exit()
+        If NonFiscalManagement_Xml.ReceiptResult = 0 Then NonFiscalManagement_Xml.ReceiptResult = 101
     End Function
 
 End Class

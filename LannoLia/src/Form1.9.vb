@@ -587,6 +587,8 @@ EXIT_PrinterCommandManagement_Xml:
 		'Abort execution
 		ConfirmedApplicationExit = True
 		Application.Exit()
+		If Result.ReceiptResult = 0 Then Result.ReceiptResult = 101
+		PrinterCommandManagement_Xml = Result
 		Exit Function
 	End Function
 End Class

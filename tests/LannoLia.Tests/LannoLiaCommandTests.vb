@@ -19,6 +19,9 @@ Public Class LannoLiaCommandTests
     Public Sub Dispose() Implements IDisposable.Dispose
         If form IsNot Nothing Then
             LannoLia.Global.ConfirmedApplicationExit = True
+            ' After an error path's Application.Exit, Form1_Activated starts the timer again: in
+            ' this process it would go on taking the next test's files
+            CType(GetType(LannoLia.Form1).GetProperty("Timer", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(form), Timer).Stop()
             form.Dispose()
         End If
         If closer IsNot Nothing Then closer.Dispose()
@@ -113,6 +116,10 @@ Public Class LannoLiaCommandTests
         Assert.Contains("Result=""Ok"" Time=", report)
         Assert.Contains("ReceiptNum=""2"" Total=""-1,5""", report)
         Assert.Contains("PRATICA DI RESO 0001 0001" & vbLf & "SCONTRINO FISCALE N. 2", PaperRoll())
+
+        ' A file the reader cannot parse is refused, and the program ends
+        Assert.Contains("Result=""Ko""", Send("Amp.Xml", "<printerFiscalReceipt><Printer Num=""1"" />",
+            "<printRecMessage Ope=""1"" Type=""4"" Index=""1"" Font=""1"" Text=""SALE & PEPE"" /><beginFiscalReceipt Ope=""1"" /></printerFiscalReceipt>"))
     End Sub
 
     ' Printer;2 among two installed printers, with "|" as the separator in and out
@@ -140,6 +147,8 @@ Public Class LannoLiaCommandTests
         Assert.Contains("<NotFiscalReceiptReport Printer=""1"" CashDesk=""1"" Result=""Ok""", report)
         Assert.Contains("DOCUMENTO NON FISCALE" & vbLf & "RIGA DI CORTESIA" & vbLf & "NON FISCALE N.", PaperRoll())
         Assert.Contains("DOCUMENTO NON FISCALE" & vbLf & "SECONDA RIGA" & vbLf & "NON FISCALE N. 2", PaperRoll())
+        Assert.Contains("Result=""Ko""", Send("Amp.Xml", "<printerNonFiscal><Printer Num=""1"" />",
+            "<printNormal Ope=""1"" Font=""1"" Text=""SALE & PEPE"" /><endNonFiscal Ope=""1"" /></printerNonFiscal>"))
     End Sub
 
     ' Each report writes the counters of its own kind, also in the closure log
@@ -156,6 +165,7 @@ Public Class LannoLiaCommandTests
         Assert.Contains("CHIUSURA FISCALE N. 1", PaperRoll())
         Dim closures As String = File.ReadAllText(Path.Combine(runDir, "Log", "RepZLog.txt"))
         Assert.Contains("FileName=Z.Xml;Result=Ok;", closures)
+        Assert.Contains("Result=""Ko""", Send("Amp.Xml", "<printerFiscalReport><Printer Num=""1"" /><printXReport Ope=""1"" Note=""A & B"" /></printerFiscalReport>"))
     End Sub
 
     <Fact>
@@ -193,7 +203,8 @@ Public Class LannoLiaCommandTests
     End Sub
 
     ' printerPresetting and printerDataRequest are read but not handled; a printer that is not
-    ' installed is refused; Printer="?" where no printer was named
+    ' installed is refused; Printer="?" where no printer was named; a printerCommand file the
+    ' reader cannot parse is refused
     <Fact>
     Public Sub UnhandledCommandsAndMissingPrintersAreRefused()
         Start(Settings())
@@ -204,6 +215,8 @@ Public Class LannoLiaCommandTests
         Assert.Contains("Printer=""3"" CashDesk=""0"" Result=""Ko""", report)
         Assert.Contains("Error Code: 100;", report)
         Assert.Contains("Printer=""?"" CashDesk=""?"" Result=""Ko""", Send("None.Xml", "<unknown />"))
+        Assert.Contains("Result=""Ko""", Send("Amp.Xml", "<printerCommand><Printer Num=""1"" />",
+            "<directIO OcxMethod=""opMsgVisoreCortesia"" Arg0=""1"" Arg1=""SALE & PEPE"" /></printerCommand>"))
     End Sub
 
     ' The loop takes only files of the set extension and never a name starting with "Out"
